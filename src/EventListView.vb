@@ -64,7 +64,6 @@ Public Class EventListView
             e.Graphics.DrawRectangle(Pens.DarkGray, New Rectangle(e.Bounds.X, e.Bounds.Y, e.Bounds.Width - 1, e.Bounds.Height - 1))
 
             Dim f As New Font("Arial", 9, FontStyle.Bold)
-            f = e.Font
 
             Try
 

@@ -28,7 +28,7 @@ Public Class Form1
         ' Clear removes columns and items alike, so calling this again rebuilds the list from
         ' scratch.
         view.Clear()
-        view.View = View.Details
+        view.View = Windows.Forms.View.Details
         view.Columns.Add("Hex Record Number", 95, HorizontalAlignment.Left)
         ' Column 0 (hex record number) is hidden with zero width but still holds data. Code
         ' indexes SubItems by position (6 is Description), so inserting or reordering columns
@@ -805,7 +805,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub SearchRuntimeEventsToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SearchRuntimeEventsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SearchRuntimeEventsToolStripMenuItem.Click
         Dim runtimeList = searchRuntimeEvents(0)
         Dim searchResult = New frmSearchResults(runtimeList.ToArray, 0, Nothing)
 

@@ -20,7 +20,7 @@ Public Class frmFollower
         cboEventFiles.Items.Clear()
         cboEventFiles.Items.Add("")
         Dim dirInfo As New DirectoryInfo(folder)
-        For Each fileInfo As FileInfo In dirInfo.GetFiles("*.csv", SearchOption.TopDirectoryOnly)
+        For Each fileInfo As IO.FileInfo In dirInfo.GetFiles("*.csv", SearchOption.TopDirectoryOnly)
             ' Each file is inserted at index 1, so the list ends up in reverse of GetFiles order
             ' and index 0 keeps the blank entry.
             cboEventFiles.Items.Insert(1, fileInfo.ToString)

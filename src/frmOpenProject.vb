@@ -56,7 +56,7 @@ Public Class frmOpenProject
                 If System.IO.Directory.Exists(getFollowerLocation(i)) Then
                     ' The "&" makes the inverter number the menu mnemonic.
                     Dim ToolStripMenuItem_ As New System.Windows.Forms.ToolStripMenuItem("Inverter &" & i & " Log")
-                    AddHandler ToolStripMenuItem_.Click, AddressOf Form1.FollowerMenuItems_Click
+                    AddHandler ToolStripMenuItem_.Click, AddressOf My.Forms.Form1.FollowerMenuItems_Click
                     Form1.ParallelDriveToolStripMenuItem.DropDownItems.Add(ToolStripMenuItem_)
                 End If
             Next
@@ -163,7 +163,7 @@ Public Class frmOpenProject
             Dim strFollowerLocation As String = getFollowerLocation(i)
             If System.IO.Directory.Exists(getFollowerLocation(i)) Then
                 Dim ToolStripMenuItem_ As New System.Windows.Forms.ToolStripMenuItem("Inverter &" & i & " Log")
-                AddHandler ToolStripMenuItem_.Click, AddressOf Form1.FollowerMenuItems_Click
+                AddHandler ToolStripMenuItem_.Click, AddressOf My.Forms.Form1.FollowerMenuItems_Click
 
                 Form1.ParallelDriveToolStripMenuItem.DropDownItems.Add(ToolStripMenuItem_)
                 Form1.projectIsParallel = True

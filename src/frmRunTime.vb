@@ -80,6 +80,92 @@ Public Class frmRunTime
 
     Private startx As Integer
 
+    ''' <summary>
+    ''' Plots the run-time events (searchRuntimeEvents) as drive state over time, x being seconds
+    ''' since the first event, and fills the Lifetime group.
+    ''' </summary>
+    Public Sub New(events As List(Of EventLogItem))
+        InitializeComponent()
+        runEvents = events
+
+        y_running = 3
+        y_stopped = 1
+        y_off = 0
+        y_unknown = 2
+        yMin = -1
+        yMax = 4
+        color_running = System.Drawing.Color.FromArgb(0, 255, 64) 'green, as drawRunTimePoint's closing points
+        color_stopped = Color.Orange
+        color_off = Color.Gray
+        color_unknown = Color.Goldenrod
+        color_faultMarker = Color.Red
+        color_stopMarker = Color.Blue
+        size_faultMarker = 7
+        size_faultStopMarker = 11
+        size_stopMarker = 7
+        style_faultMarker = MarkerStyle.Circle
+        style_stopMarker = MarkerStyle.Square
+        labelsMax = 20
+        zoomWidthMin = 3600
+        yOffsetIncrement = 10
+        yOffsetMax = 30
+        dateFormat = "MMM dd, yyyy  hh:mm tt"
+        runStats = New RunStatistics
+        lastState = driveState.unknown
+
+        Chart1.Series.Add("Runtime")
+        Chart1.Series(0).ChartType = SeriesChartType.Line
+        Chart1.Series(0).BorderWidth = 2
+        Chart1.ChartAreas(0).AxisY.Minimum = yMin
+        Chart1.ChartAreas(0).AxisY.Maximum = yMax
+
+        lblTimeShown.Text = ""
+        Dim first As EventLogItem = runEvents.FirstOrDefault(Function(ev) ev.eventCode <> "")
+        If first Is Nothing Then Exit Sub
+        initialTime = first.getFullDate()
+        initialSeconds = initialTime.Ticks / (10 ^ 7)
+
+        Dim x As Integer = 0
+        For Each eli As EventLogItem In runEvents
+            If eli.eventCode = "" Then
+                ' End of a file: a run ends at the file's last event and the state is unknown.
+                drawRunTimePoint(driveState.unknown, x, driveEvent.none, eli, "", True)
+                Continue For
+            End If
+            x = CInt(CLng(eli.getFullDate().Ticks / (10 ^ 7)) - initialSeconds)
+            xMax = Math.Max(xMax, x)
+            If eli.eventCode >= 1111 And eli.eventCode <= 1114 Then
+                drawRunTimePoint(driveState.running, x, driveEvent.none, eli)
+            ElseIf eli.eventType = "Fault" Then
+                drawRunTimePoint(driveState.unknown, x, driveEvent.fault, eli)
+            ElseIf eli.eventCode = 1103 Or eli.eventCode = 1101 Or eli.eventCode = 1110 Then
+                drawRunTimePoint(driveState.stopped, x, driveEvent.stopCmd, eli)
+            End If
+        Next
+
+        Dim lifetime As RunStatistics = calculateRunStatistics(runEvents, initialSeconds, initialSeconds + xMax)
+        lblTotal.Text = formatTimeCount(xMax, False, 3, ", ")
+        lblRunTime.Text = formatTimeCount(lifetime.runTime, False, 3, ", ")
+        lblStarts.Text = lifetime.starts
+        lblStops.Text = lifetime.stops
+        lblFaults.Text = lifetime.faults
+        lblFaultStops.Text = lifetime.faultStops
+        lblFromTime.Text = initialTime.ToString(dateFormat)
+        lblToTime.Text = getDateFromOffset(xMax).ToString(dateFormat)
+
+        zoomWidthMax = xMax
+        TrackBarZoom.Minimum = 1
+        TrackBarZoom.Maximum = Math.Max(1, CInt(Math.Ceiling(xMax / zoomWidthMin)))
+        TrackBarZoom.Value = TrackBarZoom.Maximum
+
+        ' The whole range is shown first, with the fault labels when they fit.
+        xWidth = xMax
+        Chart1.ChartAreas(0).AxisX.Minimum = xMin
+        Chart1.ChartAreas(0).AxisX.Maximum = xMax
+        lblTimeShown.Text = formatTimeCount(xMax, True, 2, "," & System.Environment.NewLine)
+        CheckBoxFaultLabels.Checked = runStats.faultStops <= labelsMax
+    End Sub
+
     Private Sub frmRunTime_Load(sender As Object, e As EventArgs)
 
     End Sub

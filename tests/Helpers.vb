@@ -1,0 +1,118 @@
+Imports System.Collections.Concurrent
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs test code on one long-lived thread, so the program's default form instances (which are per
+''' thread) and its windows are shared by every test, as they are in the running program.
+''' </summary>
+Public Module UI
+    Private ReadOnly work As New BlockingCollection(Of Action)
+    Private uiThread As Thread
+
+    Public Sub Run(action As Action)
+        If uiThread Is Nothing Then
+            uiThread = New Thread(Sub()
+                                      For Each job In work.GetConsumingEnumerable()
+                                          job()
+                                      Next
+                                  End Sub)
+            uiThread.IsBackground = True
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.Start()
+        End If
+        Dim failure As Exception = Nothing
+        Using done As New ManualResetEventSlim()
+            work.Add(Sub()
+                         Try
+                             action()
+                             Pump()
+                         Catch ex As Exception
+                             failure = ex
+                         End Try
+                         done.Set()
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Public ReadOnly Property Forms As EventViewer.My.MyProject.MyForms
+        Get
+            Return EventViewer.My.MyProject.Forms
+        End Get
+    End Property
+
+    Public Sub Pump(Optional times As Integer = 5)
+        For i = 1 To times
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action while answering each modal window it opens (message boxes, file dialogs)
+    ''' with respond; returns the text of every modal window seen.
+    ''' </summary>
+    Public Function Answering(action As Action, Optional respond As Action(Of Form) = Nothing) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim handled As New HashSet(Of Form)
+        If respond Is Nothing Then respond = Sub(f) Click(f, "OK")
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then
+                                           seen.Add(Texts(f))
+                                           respond(f)
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    ''' <summary>
+    ''' A window's caption and the strings it holds (a message box keeps its message in a field).
+    ''' </summary>
+    Public Function Texts(f As Form) As String
+        Dim result As String = f.Text
+        Dim t As Type = f.GetType()
+        Do While t IsNot GetType(Form)
+            For Each field In t.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
+                If field.FieldType Is GetType(String) Then result &= " | " & CStr(field.GetValue(f))
+            Next
+            t = t.BaseType
+        Loop
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' Clicks the button of the window whose text (without its "&amp;") is given, or closes the
+    ''' window when it has none.
+    ''' </summary>
+    Public Sub Click(f As Form, text As String)
+        Dim button As Button = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = text)
+        If button Is Nothing Then f.Close() Else button.PerformClick()
+    End Sub
+
+    Public Function AllControls(parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
+    Public Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T).LastOrDefault()
+    End Function
+
+    Public Sub CloseAll(Of T As Form)()
+        For Each f In Application.OpenForms.OfType(Of T).ToList()
+            f.Close()
+        Next
+    End Sub
+End Module
