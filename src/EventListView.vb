@@ -15,29 +15,32 @@ Public Class EventListView
     End Sub
 
     Private Sub event_drawSubItem(sender As Object, e As DrawListViewSubItemEventArgs) Handles Me.DrawSubItem
+        ' The text colour is kept here: setting the sub-item's ForeColor repaints the row, so doing it
+        ' while painting would repaint without end.
+        Dim foreColor As Color
 
         ' Only the two row backgrounds, ControlLightLight and LightGray, get selection
         ' highlighting; colour-coded cells keep their colour even when selected.
         If Not (e.SubItem.BackColor = SystemColors.ControlLightLight Or e.SubItem.BackColor = Color.LightGray) Then
             ' define own coloring
             e.Graphics.FillRectangle(New SolidBrush(e.SubItem.BackColor), e.Bounds)
-            e.SubItem.ForeColor = Color.Black
+            foreColor = Color.Black
         Else
 
             If e.Item.Selected Then
                 If Me.Focused Then ' multiselection, backcolor for selected lines
                     e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds)
-                    e.SubItem.ForeColor = SystemColors.HighlightText
+                    foreColor = SystemColors.HighlightText
 
                 Else ' Not focused, backcolor for selected lines
                     ' Unfocused selection is hatched over the cell's own background, so it stays
                     ' distinct from the focused solid highlight.
                     e.Graphics.FillRectangle(New HatchBrush(HatchStyle.BackwardDiagonal, SystemColors.Highlight, e.SubItem.BackColor), e.Bounds)
-                    e.SubItem.ForeColor = Color.Black
+                    foreColor = Color.Black
                 End If
             Else
                 e.Graphics.FillRectangle(New SolidBrush(e.SubItem.BackColor), e.Bounds)
-                e.SubItem.ForeColor = Color.Black
+                foreColor = Color.Black
             End If
 
         End If
@@ -48,7 +51,7 @@ Public Class EventListView
         sf.Trimming = StringTrimming.EllipsisCharacter
 
         ' The leading space pads the text away from the cell's left edge.
-        e.Graphics.DrawString(" " + e.SubItem.Text, e.SubItem.Font, New SolidBrush(e.SubItem.ForeColor), e.Bounds, sf)
+        e.Graphics.DrawString(" " + e.SubItem.Text, e.SubItem.Font, New SolidBrush(foreColor), e.Bounds, sf)
     End Sub
 
     Private Sub event_drawColumnHeader(sender As Object, e As DrawListViewColumnHeaderEventArgs) Handles Me.DrawColumnHeader

@@ -62,7 +62,7 @@ Public Class frmFTP
                     For Each file In info.GetFiles("*.csv", IO.SearchOption.TopDirectoryOnly)
                         ' Each file is inserted at 1, so index 0 stays blank and the files end up
                         ' in reverse enumeration order.
-                        Form1.cboEventFiles.Items.Insert(1, file.ToString)
+                        Form1.cboEventFiles.Items.Insert(1, file.Name)
                     Next
                     'does not get follower files if IP is not the leader
                     If Not address.Equals(getInverterIP(CInt(getLogicalAddress()))) Then

@@ -23,7 +23,7 @@ Public Class frmFollower
         For Each fileInfo As IO.FileInfo In dirInfo.GetFiles("*.csv", SearchOption.TopDirectoryOnly)
             ' Each file is inserted at index 1, so the list ends up in reverse of GetFiles order
             ' and index 0 keeps the blank entry.
-            cboEventFiles.Items.Insert(1, fileInfo.ToString)
+            cboEventFiles.Items.Insert(1, fileInfo.Name)
         Next
 
         ' Only the blank entry means no CSV files, so nothing is selected and the list stays

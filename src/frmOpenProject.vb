@@ -21,8 +21,8 @@ Public Class frmOpenProject
             Dim dri As IO.DirectoryInfo
 
             For Each dri In aryDi
-                cboProjectName.Items.Add(dri.ToString)
-                projects.Add(dri.ToString)
+                cboProjectName.Items.Add(dri.Name)
+                projects.Add(dri.Name)
             Next
         End If
 
@@ -77,7 +77,7 @@ Public Class frmOpenProject
         For Each fi In di1.GetFiles("*.csv", System.IO.SearchOption.TopDirectoryOnly)
             ' Each file is inserted at index 1, so the list ends up in reverse enumeration order
             ' and the blank entry stays at index 0.
-            Form1.cboEventFiles.Items.Insert(1, fi.ToString)
+            Form1.cboEventFiles.Items.Insert(1, fi.Name)
         Next
 
         Form1.projectOpened = True
@@ -155,7 +155,7 @@ Public Class frmOpenProject
         For Each fi In di.GetFiles("*.csv", SearchOption.TopDirectoryOnly)
             ' Same ordering as the local case: reverse enumeration order, with the blank entry
             ' kept at index 0.
-            Form1.cboEventFiles.Items.Insert(1, fi.ToString)
+            Form1.cboEventFiles.Items.Insert(1, fi.Name)
         Next
 
         Form1.projectIsParallel = False

@@ -26,7 +26,7 @@ Public Module UI
         Using done As New ManualResetEventSlim()
             work.Add(Sub()
                          Try
-                             action()
+                             Answering(action)
                              Pump()
                          Catch ex As Exception
                              failure = ex
@@ -38,7 +38,7 @@ Public Module UI
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
-    Public ReadOnly Property Forms As EventViewer.My.MyProject.MyForms
+    Friend ReadOnly Property Forms As EventViewer.My.MyProject.MyForms
         Get
             Return EventViewer.My.MyProject.Forms
         End Get
@@ -51,29 +51,38 @@ Public Module UI
         Next
     End Sub
 
+    Private ReadOnly handled As New HashSet(Of Form)
+    Private responder As Action(Of Form) = Sub(f) Click(f, "OK")
+    Private seenNow As New List(Of String)
+    Private watcher As Windows.Forms.Timer
+
     ''' <summary>
     ''' Runs the action while answering each modal window it opens (message boxes, file dialogs)
-    ''' with respond; returns the text of every modal window seen.
+    ''' with respond (default: its OK button); returns the text of every modal window seen. Outside
+    ''' this, a modal window is answered with OK so that no test waits for a person.
     ''' </summary>
     Public Function Answering(action As Action, Optional respond As Action(Of Form) = Nothing) As List(Of String)
+        If watcher Is Nothing Then
+            watcher = New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler watcher.Tick, Sub()
+                                         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                             If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then
+                                                 seenNow.Add(Texts(f))
+                                                 responder(f)
+                                             End If
+                                         Next
+                                     End Sub
+            watcher.Start()
+        End If
+        Dim oldResponder = responder, oldSeen = seenNow
         Dim seen As New List(Of String)
-        Dim handled As New HashSet(Of Form)
-        If respond Is Nothing Then respond = Sub(f) Click(f, "OK")
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then
-                                           seen.Add(Texts(f))
-                                           respond(f)
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
+        responder = If(respond, Sub(f As Form) Click(f, "OK"))
+        seenNow = seen
         Try
             action()
         Finally
-            timer.Stop()
-            timer.Dispose()
+            responder = oldResponder
+            seenNow = oldSeen
         End Try
         Return seen
     End Function

@@ -81,18 +81,24 @@ Public Module TestData
     ''' from the dialog's list.
     ''' </summary>
     Public Sub OpenProject(name As String)
-        Dim main = Forms.Form1
-        If Not main.Visible Then
-            main.Show()
-        Else
-            CloseAll(Of frmFollower)()
-            CloseAll(Of frmSearchResults)()
-            main.OpenProjectToolStripMenuItem.PerformClick()
-        End If
+        ShowMain()
+        Forms.Form1.OpenProjectToolStripMenuItem.PerformClick()
         Pump()
         Dim dialog = Forms.frmOpenProject
         dialog.cboProjectName.SelectedItem = name
         dialog.OK_Button.PerformClick()
+        Pump()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the main window with no dialog in front and no other windows open.
+    ''' </summary>
+    Public Sub ShowMain()
+        If Not Forms.Form1.Visible Then Forms.Form1.Show()
+        Pump()
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(w) w IsNot Forms.Form1).ToList()
+            f.Close()
+        Next
         Pump()
     End Sub
 

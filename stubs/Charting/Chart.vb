@@ -97,7 +97,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 End If
                 a.AreaRect = r
                 Dim left As Single = If(a.AxisY.LabelStyle.Enabled, 50, 8) + If(a.AxisY.Title = "", 0, 18)
-                Dim bottom As Single = If(a.AxisX.LabelStyle.Enabled, 20, 6) + If(a.AxisX.Title = "", 0, 16)
+                Dim bottom As Single = If(a.AxisX.LabelStyle.Enabled, 20, 8) + If(a.AxisX.Title = "", 0, 16)
                 a.PlotRect = New RectangleF(r.Left + left, r.Top + 6,
                                             Math.Max(1, r.Width - left - 10), Math.Max(1, r.Height - 6 - bottom))
             Next

@@ -1,0 +1,56 @@
+Public Class ProjectTests
+    <Fact>
+    Public Sub NewProject_RefusesBadNames_ThenCreatesTheProjectAndOpensGetFiles()
+        UI.Run(Sub()
+                   ShowMain()
+                   NewProject("Taken")
+                   Dim fresh = Path.Combine(ProjectsFolder(), "Fresh")
+                   If Directory.Exists(fresh) Then Directory.Delete(fresh, True)
+                   Forms.Form1.NewProjectToolStripMenuItem.PerformClick()
+                   Pump()
+                   Dim setup = OpenForm(Of frmProjectNameSetup)()
+                   For Each pair In {({"", "Project Name Missing"}), ({"a#b", "Invalid System Characters"}), ({"com1", "Invalid System Characters"}), ({"Taken", "Duplicate Project Name"})}
+                       setup.txtProjectName.Text = pair(0)
+                       Dim shown = Answering(Sub() setup.OK_Button.PerformClick())
+                       Assert.Contains(pair(1), Assert.Single(shown))
+                   Next
+
+                   setup.txtProjectName.Text = "Fresh"
+                   setup.OK_Button.PerformClick()
+                   Pump()
+                   Assert.True(File.Exists(Path.Combine(fresh, "settings.xml")))
+                   Assert.True(Directory.Exists(Path.Combine(fresh, "log")))
+                   Dim getFiles = OpenForm(Of frmFTP)()
+                   Assert.True(getFiles.Visible)
+                   getFiles.BtnCancel.PerformClick()
+                   Assert.Equal("Beldanix Event Viewer:  Fresh", Forms.Form1.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OpenProject_FromItsSearchBox_ListsTheFilesAndShowsColouredRows()
+        UI.Run(Sub()
+                   StandardProject("Alpha")
+                   ShowMain()
+                   Forms.Form1.OpenProjectToolStripMenuItem.PerformClick()
+                   Pump()
+                   Dim dialog = Forms.frmOpenProject
+                   dialog.txtSearchProjects.Text = "alp"
+                   Assert.Equal("Alpha", dialog.cboProjectName.Text)
+                   dialog.OK_Button.PerformClick()
+                   Pump()
+
+                   Dim main = Forms.Form1
+                   Assert.Equal({"", "00000000.csv", "00000400.csv"}, main.cboEventFiles.Items.Cast(Of String).OrderBy(Function(s) s))
+                   Assert.Equal(1, main.cboEventFiles.SelectedIndex)
+                   main.cboEventFiles.SelectedItem = "00000400.csv"
+                   Pump()
+                   Assert.Equal(6, main.lvEvents.Items.Count)
+                   Assert.Equal(Color.LightGreen, Item(main.lvEvents, &H400).SubItems(6).BackColor)
+                   Assert.Equal(Color.Red, Item(main.lvEvents, &H402).SubItems(4).BackColor)
+                   Assert.Equal(Color.LightBlue, Item(main.lvEvents, &H404).SubItems(4).BackColor)
+                   Assert.Equal(Color.Yellow, Item(main.lvEvents, &H405).SubItems(4).BackColor)
+                   Assert.Equal("Ground Fault", Item(main.lvEvents, &H402).eventName)
+               End Sub)
+    End Sub
+End Class
