@@ -114,7 +114,7 @@ Public Class frmOpenProject
 
         strFolder = FolderBrowserDialog1.SelectedPath
 
-        strArray = strFolder.Split("\")
+        strArray = strFolder.Split("\"c, "/"c)
         ' The project name is the last path segment; a drive root such as "C:\" yields an empty
         ' name.
         Dim projectName As String = strArray(strArray.Length - 1)

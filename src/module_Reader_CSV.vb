@@ -56,8 +56,11 @@ Module module_Reader_CSV
                 Dim eventDate As Date = Date.ParseExact(f(1), "yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture)
                 Dim data1 As String = f(6)
                 Dim data2 As String = f(7)
-                If checkData AndAlso data1 <> "" AndAlso Not checkDataPresent(f(0), "1", data1, inverter) Then data1 = "-"
-                If checkData AndAlso data2 <> "" AndAlso Not checkDataPresent(f(0), "2", data2, inverter) Then data2 = "-"
+                ' A row linked to a follower has its data in that follower's log, under its record there.
+                Dim record As String = f(0), owner As Integer = inverter
+                If f(10) <> "" Then record = getHexString(CInt("&H" & f(11))) : owner = CInt(f(10))
+                If checkData AndAlso data1 <> "" AndAlso Not checkDataPresent(record, "1", data1, owner) Then data1 = "-"
+                If checkData AndAlso data2 <> "" AndAlso Not checkDataPresent(record, "2", data2, owner) Then data2 = "-"
                 item = New EventLogItem(f(0), f(0), eventDate, f(2), f(3), f(4), f(5), data1, data2, f(8), CInt(Val(f(9))), f(10), f(11))
             Catch ex As Exception
                 item = New EventLogItem()

@@ -124,4 +124,25 @@ Public Module UI
             f.Close()
         Next
     End Sub
+
+    ''' <summary>
+    ''' Raises a control's event the way a person's action does, through its protected On method
+    ''' (e.g. "OnScroll", "OnKeyDown", "OnDoubleClick", "OnMouseUp").
+    ''' </summary>
+    Public Sub Raise(target As Object, method As String, Optional args As EventArgs = Nothing)
+        Dim m = target.GetType().GetMethods(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).First(Function(x) x.Name = method AndAlso x.GetParameters().Length = 1)
+        m.Invoke(target, {If(args, EventArgs.Empty)})
+        Pump()
+    End Sub
+
+    ''' <summary>
+    ''' Opens a row menu over the list (raising its Opening handler) and clicks one of its items.
+    ''' </summary>
+    Public Sub ClickRowMenu(menu As ContextMenuStrip, list As Control, menuItem As ToolStripItem)
+        menu.Show(list, New Point(20, 40))
+        Pump()
+        menuItem.PerformClick()
+        menu.Close()
+        Pump()
+    End Sub
 End Module
