@@ -184,7 +184,7 @@ Public Class frmRunTime
         Dim lastRunningStart As Long = 0
         For Each eli As EventLogItem In events
             If eli.eventCode = "" Then 'EOF
-                If state = driveState.running Then
+                If state = driveState.running AndAlso curr >= startSeconds Then
                     stats.runTime += curr - lastRunningStart
                     stats.stops += 1
                 End If
