@@ -364,6 +364,7 @@ Module GetFTP
                     ' treated as text, not copied byte for byte.
                     reader = New System.IO.StreamReader(response.GetResponseStream, True)
                     Dim responseFromServer As String = reader.ReadToEnd()
+                    response.Close()
                     System.IO.File.WriteAllText(localPath & currentFile.name, responseFromServer)
                 End If
 
@@ -496,6 +497,7 @@ Module GetFTP
             response = DirectCast(request.GetResponse(), System.Net.HttpWebResponse)
             reader = New System.IO.StreamReader(response.GetResponseStream, True)
             Dim responseFromServer As String = reader.ReadToEnd()
+            response.Close()
             Dim xml As New System.Xml.XmlDocument
             xml.InnerXml = responseFromServer
 
