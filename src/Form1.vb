@@ -257,10 +257,10 @@ Public Class Form1
                 System.IO.Directory.CreateDirectory(appDataFolder)
             End If
 
-            System.Diagnostics.Process.Start("explorer.exe", appDataFolder)
+            System.Diagnostics.Process.Start("explorer.exe", """" & appDataFolder & """")
 
         Else
-            System.Diagnostics.Process.Start("explorer.exe", TagVariables.ProjectFolder)
+            System.Diagnostics.Process.Start("explorer.exe", """" & TagVariables.ProjectFolder & """")
         End If
     End Sub
 
@@ -451,7 +451,7 @@ Public Class Form1
         Dim errorFlags As Boolean = zipProject()
 
         If errorFlags = True Then
-            System.Diagnostics.Process.Start("explorer.exe", TagVariables.ProjectFolder)
+            System.Diagnostics.Process.Start("explorer.exe", """" & TagVariables.ProjectFolder & """")
         Else
             MsgBox("Failed to Zip Project Folder", vbExclamation, "File Operation Failed")
         End If

@@ -731,7 +731,7 @@ Module Module_files
         End Try
         ' Opens the folder that received the file. When the user picks another folder, that folder
         ' is opened.
-        Process.Start("explorer.exe", exportFolder)
+        Process.Start("explorer.exe", """" & exportFolder & """")
     End Sub
 
     ''' <summary>
@@ -788,6 +788,6 @@ Module Module_files
             MsgBox("Failed to create file" & Environment.NewLine & exportPath, MsgBoxStyle.ApplicationModal + MsgBoxStyle.Exclamation, "Export Failed")
             Return
         End Try
-        Process.Start("explorer.exe", exportFolder)
+        Process.Start("explorer.exe", """" & exportFolder & """")
     End Sub
 End Module
