@@ -125,6 +125,10 @@ Public Class SearchTests
                    Dim results = Search("3102")
                    Assert.Equal({"00000002"}, Records(results))
                    Assert.Equal(1, results.inverter)
+                   SelectRow(follower.lvEvents, 1)
+                   SelectRow(results.lvEvents, 2)
+                   Raise(results.lvEvents, "OnDoubleClick")
+                   Assert.Equal("00000002", CType(follower.lvEvents.SelectedItems(0), EventLogItem).recordNumber)
                End Sub)
     End Sub
 
