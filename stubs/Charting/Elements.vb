@@ -528,12 +528,66 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         End Sub
     End Class
 
-    Public Class SeriesCollection
-        Inherits Global.System.Collections.ObjectModel.Collection(Of Series)
+    ' The chart's named elements (series, areas, legends), found by index or by name; adding or
+    ' removing one redraws the chart.
+    Public Class NamedCollection(Of T As Class)
+        Inherits Global.System.Collections.ObjectModel.Collection(Of T)
         Private ReadOnly _chart As Chart
+        Private ReadOnly _getName As Func(Of T, String)
+        Private ReadOnly _attach As Action(Of T, Chart)
+
+        Friend Sub New(chart As Chart, getName As Func(Of T, String), Optional attach As Action(Of T, Chart) = Nothing)
+            _chart = chart : _getName = getName : _attach = attach
+        End Sub
+
+        Default Public Overloads ReadOnly Property Item(name As String) As T
+            Get
+                Dim found As T = Find(name)
+                If found Is Nothing Then Throw New ArgumentException("No chart element named '" & name & "'.")
+                Return found
+            End Get
+        End Property
+
+        Friend Function Find(name As String) As T
+            For Each element As T In Me
+                If _getName(element) = name Then Return element
+            Next
+            Return Nothing
+        End Function
+
+        Private Sub Attach(element As T, chart As Chart)
+            If _attach IsNot Nothing Then _attach(element, chart)
+        End Sub
+
+        Protected Overrides Sub InsertItem(index As Integer, item As T)
+            Attach(item, _chart)
+            MyBase.InsertItem(index, item)
+            _chart.Invalidate()
+        End Sub
+        Protected Overrides Sub SetItem(index As Integer, item As T)
+            Attach(item, _chart)
+            MyBase.SetItem(index, item)
+            _chart.Invalidate()
+        End Sub
+        Protected Overrides Sub RemoveItem(index As Integer)
+            Attach(Me.Item(index), Nothing)
+            MyBase.RemoveItem(index)
+            _chart.Invalidate()
+        End Sub
+        Protected Overrides Sub ClearItems()
+            For Each element As T In Me
+                Attach(element, Nothing)
+            Next
+            MyBase.ClearItems()
+            _chart.Invalidate()
+        End Sub
+    End Class
+
+    Public Class SeriesCollection
+        Inherits NamedCollection(Of Series)
 
         Friend Sub New(chart As Chart)
-            _chart = chart
+            MyBase.New(chart, Function(s) s.Name, Sub(s, c) s.Chart = c)
         End Sub
 
         ' Adds a new, empty series and returns it.
@@ -542,111 +596,21 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Add(s)
             Return s
         End Function
-
-        Default Public Overloads ReadOnly Property Item(name As String) As Series
-            Get
-                For Each s As Series In Me
-                    If s.Name = name Then Return s
-                Next
-                Throw New ArgumentException("No series named '" & name & "'.")
-            End Get
-        End Property
-
-        Protected Overrides Sub InsertItem(index As Integer, item As Series)
-            item.Chart = _chart
-            MyBase.InsertItem(index, item)
-            _chart.Invalidate()
-        End Sub
-        Protected Overrides Sub SetItem(index As Integer, item As Series)
-            item.Chart = _chart
-            MyBase.SetItem(index, item)
-            _chart.Invalidate()
-        End Sub
-        Protected Overrides Sub RemoveItem(index As Integer)
-            Me.Item(index).Chart = Nothing
-            MyBase.RemoveItem(index)
-            _chart.Invalidate()
-        End Sub
-        Protected Overrides Sub ClearItems()
-            For Each s As Series In Me
-                s.Chart = Nothing
-            Next
-            MyBase.ClearItems()
-            _chart.Invalidate()
-        End Sub
     End Class
 
     Public Class ChartAreaCollection
-        Inherits Global.System.Collections.ObjectModel.Collection(Of ChartArea)
-        Private ReadOnly _chart As Chart
+        Inherits NamedCollection(Of ChartArea)
 
         Friend Sub New(chart As Chart)
-            _chart = chart
-        End Sub
-
-        Default Public Overloads ReadOnly Property Item(name As String) As ChartArea
-            Get
-                Dim a As ChartArea = Find(name)
-                If a Is Nothing Then Throw New ArgumentException("No chart area named '" & name & "'.")
-                Return a
-            End Get
-        End Property
-
-        Friend Function Find(name As String) As ChartArea
-            For Each a As ChartArea In Me
-                If a.Name = name Then Return a
-            Next
-            Return Nothing
-        End Function
-
-        Protected Overrides Sub InsertItem(index As Integer, item As ChartArea)
-            item.Chart = _chart
-            MyBase.InsertItem(index, item)
-            _chart.Invalidate()
-        End Sub
-        Protected Overrides Sub SetItem(index As Integer, item As ChartArea)
-            item.Chart = _chart
-            MyBase.SetItem(index, item)
-            _chart.Invalidate()
-        End Sub
-        Protected Overrides Sub RemoveItem(index As Integer)
-            Me.Item(index).Chart = Nothing
-            MyBase.RemoveItem(index)
-            _chart.Invalidate()
-        End Sub
-        Protected Overrides Sub ClearItems()
-            For Each a As ChartArea In Me
-                a.Chart = Nothing
-            Next
-            MyBase.ClearItems()
-            _chart.Invalidate()
+            MyBase.New(chart, Function(a) a.Name, Sub(a, c) a.Chart = c)
         End Sub
     End Class
 
     Public Class LegendCollection
-        Inherits Global.System.Collections.ObjectModel.Collection(Of Legend)
-        Private ReadOnly _chart As Chart
+        Inherits NamedCollection(Of Legend)
 
         Friend Sub New(chart As Chart)
-            _chart = chart
-        End Sub
-
-        Default Public Overloads ReadOnly Property Item(name As String) As Legend
-            Get
-                For Each l As Legend In Me
-                    If l.Name = name Then Return l
-                Next
-                Throw New ArgumentException("No legend named '" & name & "'.")
-            End Get
-        End Property
-
-        Protected Overrides Sub InsertItem(index As Integer, item As Legend)
-            MyBase.InsertItem(index, item)
-            _chart.Invalidate()
-        End Sub
-        Protected Overrides Sub RemoveItem(index As Integer)
-            MyBase.RemoveItem(index)
-            _chart.Invalidate()
+            MyBase.New(chart, Function(l) l.Name)
         End Sub
     End Class
 
