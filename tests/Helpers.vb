@@ -10,10 +10,13 @@ Imports System.Threading
 Public Module UI
     Private ReadOnly work As New BlockingCollection(Of Action)
     Private uiThread As Thread
+    Private escaped As Exception
 
     Public Sub Run(action As Action)
         If uiThread Is Nothing Then
             uiThread = New Thread(Sub()
+                                      ' An exception that escapes an event handler ends the program; here it fails the test.
+                                      AddHandler Application.ThreadException, Sub(sender, e) escaped = e.Exception
                                       For Each job In work.GetConsumingEnumerable()
                                           job()
                                       Next
@@ -26,8 +29,10 @@ Public Module UI
         Using done As New ManualResetEventSlim()
             work.Add(Sub()
                          Try
+                             escaped = Nothing
                              Answering(action)
                              Pump()
+                             If escaped IsNot Nothing Then Throw escaped
                          Catch ex As Exception
                              failure = ex
                          End Try
