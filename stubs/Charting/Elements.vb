@@ -56,7 +56,8 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property Name As String = ""
     End Class
 
-    Public Class LabelStyle
+    ' A part of an axis that can be turned off: its labels or its tick marks.
+    Public Class AxisPart
         Friend Owner As Axis
         Private _enabled As Boolean = True
         Public Property Enabled As Boolean
@@ -69,17 +70,12 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         End Property
     End Class
 
+    Public Class LabelStyle
+        Inherits AxisPart
+    End Class
+
     Public Class TickMark
-        Friend Owner As Axis
-        Private _enabled As Boolean = True
-        Public Property Enabled As Boolean
-            Get
-                Return _enabled
-            End Get
-            Set(value As Boolean)
-                _enabled = value : Owner.Changed()
-            End Set
-        End Property
+        Inherits AxisPart
     End Class
 
     ' Position of a chart area, in percent of the chart's client size.
