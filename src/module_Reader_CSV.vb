@@ -13,11 +13,6 @@ Module module_Reader_CSV
     ''' </summary>
     Public eventTypeStrings As String() = {"Event", "Fault", "Lockout", "Warning", "Limit"}
 
-    ''' <summary>
-    ''' Codes that start (1111 to 1114) or stop (1101, 1103, 1110) a run; faults are found by type.
-    ''' </summary>
-    Public runtimeCodes As Integer() = {1101, 1103, 1110, 1111, 1112, 1113, 1114}
-
     Public Sub ReadEventCodes()
         Dim codeFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "EventCodes.csv")
         ' The first line is the "Code,Description" header. A description may hold commas.
@@ -87,14 +82,14 @@ Module module_Reader_CSV
     End Function
 
     ''' <summary>
-    ''' The run-time events (start and stop codes, and faults) of every log file, oldest file first;
+    ''' The run-time events (the start and stop codes, and faults) of every log file, oldest file first;
     ''' each file's events are followed by a blank EventLogItem that marks the end of that file.
     ''' </summary>
     Public Function searchRuntimeEvents(inverter As Integer) As List(Of EventLogItem)
         Dim events As New List(Of EventLogItem)
         For Each path As String In logFiles(inverter)
             For Each item As EventLogItem In readEvents(path, inverter, False)
-                If item.eventType = "Fault" OrElse (item.eventCode <> "" AndAlso runtimeCodes.Contains(CInt(item.eventCode))) Then events.Add(item)
+                If item.eventType = "Fault" OrElse (item.eventCode <> "" AndAlso frmSearchDialog.preset_startStop.Contains(CInt(item.eventCode))) Then events.Add(item)
             Next
             events.Add(New EventLogItem())
         Next
