@@ -31,14 +31,14 @@ Public Class frmOpenProject
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        If Form1.projectOpened Then
-            SecondaryProjectOpened = True
-            CleanUpForm1()
-        End If
-
         If cboProjectName.Text = "" Then
             MsgBox("Please Select a project name.", MsgBoxStyle.OkOnly, "No Project Name Selected")
             Exit Sub
+        End If
+
+        If Form1.projectOpened Then
+            SecondaryProjectOpened = True
+            CleanUpForm1()
         End If
 
         Dim projectFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Beldanix\Event Viewer"
@@ -129,10 +129,7 @@ Public Class frmOpenProject
             End If
         End If
 
-        'set project and log folder values
         If Directory.Exists(strFolder) Then
-            TagVariables.ProjectFolder = strFolder
-            TagVariables.LogFolder = strFolder & "\log\"
         Else
             MsgBox("Project Files have been moved and cannot be opened.", MsgBoxStyle.Information, "Files Moved")
             ' Reloads the list so the dialog stays usable after the error.
@@ -140,11 +137,16 @@ Public Class frmOpenProject
             Exit Sub
         End If
 
-        If Directory.Exists(TagVariables.LogFolder) = False Then
+        If Directory.Exists(strFolder & "\log\") = False Then
             MsgBox("Project is missing log folder.", MsgBoxStyle.Information, "Files Moved")
             frmOpenProject_Load(sender, e)
             Exit Sub
         End If
+
+        'set project and log folder values
+        TagVariables.ProjectFolder = strFolder
+        TagVariables.LogFolder = strFolder & "\log\"
+        loadSettings(TagVariables.ProjectFolder)
 
         Form1.cboEventFiles.Items.Clear()
         Form1.cboEventFiles.Items.Add("")

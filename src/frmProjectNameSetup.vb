@@ -19,14 +19,15 @@ Public Class frmProjectNameSetup
             Exit Sub
         End If
         Dim folder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Beldanix\Event Viewer"
-        ProjectFolder = folder & "\Projects\" & Trim(txtProjectName.Text)
-        LogFolder = ProjectFolder & "\log\"
-        settingsPath = ProjectFolder & "/settings.xml"
-        ' Checked before anything is created, so an existing project folder is never reused.
-        If System.IO.Directory.Exists(ProjectFolder) = True Then
+        ' Checked before anything is set or created, so an existing project folder is never reused.
+        If System.IO.Directory.Exists(folder & "\Projects\" & Trim(txtProjectName.Text)) = True Then
             MsgBox("Project File Name already exists.  Please choose a different name.", MsgBoxStyle.OkOnly, "Duplicate Project Name")
             Exit Sub
         End If
+        If Form1.projectOpened Then frmOpenProject.CleanUpForm1()
+        ProjectFolder = folder & "\Projects\" & Trim(txtProjectName.Text)
+        LogFolder = ProjectFolder & "\log\"
+        settingsPath = ProjectFolder & "/settings.xml"
         ' Both folders are created before the settings calls below, which use the paths set above.
         System.IO.Directory.CreateDirectory(ProjectFolder)
         System.IO.Directory.CreateDirectory(LogFolder)

@@ -598,8 +598,8 @@ Public Class frmRunTime
                     End If
                 Else
                     GroupBoxDisplayed.Visible = True
-                    calculateRunStatistics(runEvents, .Minimum + initialSeconds, .Maximum + initialSeconds, True)
                 End If
+                calculateRunStatistics(runEvents, .Minimum + initialSeconds, .Maximum + initialSeconds, True)
 
             End With
         Catch ex As Exception

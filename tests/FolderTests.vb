@@ -33,8 +33,8 @@ Public Class FolderTests
                    main.OpenProjectToolStripMenuItem.PerformClick()
                    Pump()
                    Dim dialog = Forms.frmOpenProject
-                   dialog.cboProjectName.SelectedIndex = 0
-                   Assert.Contains("No Project Name Selected", Assert.Single(Answering(Sub() dialog.OK_Button.PerformClick())))
+                   ' Closes the open project, as choosing another one does, before Cancel.
+                   dialog.CleanUpForm1()
                    dialog.Cancel_Button.PerformClick()
                    Assert.False(main.projectOpened)
                    Assert.Equal({ProjectsFolder()}, Opened(Sub() main.OpenDirectoryToolStripMenuItem.PerformClick()))

@@ -2,7 +2,12 @@ Public Class ProjectTests
     <Fact>
     Public Sub NewProject_RefusesBadNames_ThenCreatesTheProjectAndOpensGetFiles()
         UI.Run(Sub()
-                   ShowMain()
+                   Directory.CreateDirectory(Path.Combine(StandardProject("Opened"), "3", "log"))
+                   OpenProject("Opened")
+                   Dim main = Forms.Form1
+                   main.cboEventFiles.SelectedItem = "00000400.csv"
+                   Pump()
+                   SelectRow(main.lvEvents, &H401)
                    NewProject("Taken")
                    Dim fresh = Path.Combine(ProjectsFolder(), "Fresh")
                    If Directory.Exists(fresh) Then Directory.Delete(fresh, True)
@@ -14,6 +19,7 @@ Public Class ProjectTests
                        Dim shown = Answering(Sub() setup.OK_Button.PerformClick())
                        Assert.Contains(pair(1), Assert.Single(shown))
                    Next
+                   Assert.All({TagVariables.ProjectFolder, TagVariables.LogFolder, settingsPath}, Sub(p) Assert.Contains("Opened", p))
 
                    setup.txtProjectName.Text = "Fresh"
                    setup.OK_Button.PerformClick()
@@ -23,7 +29,10 @@ Public Class ProjectTests
                    Dim getFiles = OpenForm(Of frmFTP)()
                    Assert.True(getFiles.Visible)
                    getFiles.BtnCancel.PerformClick()
-                   Assert.Equal("Beldanix Event Viewer:  Fresh", Forms.Form1.Text)
+                   Assert.Equal("Beldanix Event Viewer:  Fresh", main.Text)
+                   Assert.Equal({0, 0}, {main.lvEvents.Items.Count, main.cboEventFiles.Items.Count})
+                   Assert.Equal("", main.TextBox1.Text & main.TextBox2.Text)
+                   Assert.DoesNotContain("Inverter &3 Log", main.ParallelDriveToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
                End Sub)
     End Sub
 
@@ -51,6 +60,12 @@ Public Class ProjectTests
                    Assert.Equal(Color.LightBlue, Item(main.lvEvents, &H404).SubItems(4).BackColor)
                    Assert.Equal(Color.Yellow, Item(main.lvEvents, &H405).SubItems(4).BackColor)
                    Assert.Equal("Ground Fault", Item(main.lvEvents, &H402).eventName)
+
+                   main.OpenProjectToolStripMenuItem.PerformClick()
+                   Pump()
+                   Assert.Contains("No Project Name Selected", Assert.Single(Answering(Sub() Forms.frmOpenProject.OK_Button.PerformClick())))
+                   Assert.Equal("Beldanix Event Viewer:  Alpha", main.Text)
+                   Assert.Equal(6, main.lvEvents.Items.Count)
                End Sub)
     End Sub
 End Class

@@ -4,6 +4,7 @@ Public Class ReaderTests
         UI.Run(Sub()
                    Dim elsewhere = Path.Combine(Path.GetTempPath(), "browsed-" & Guid.NewGuid().ToString("N"), "Site7")
                    WriteLog(Path.Combine(elsewhere, "log"), "00000000.csv", Ev(1, "2026-11-01 08:00:00", 1111, 0))
+                   WriteFile(Path.Combine(elsewhere, "settings.xml"), "<settings><type>standard</type><last /><logAddress /><highlight><code>1111</code></highlight></settings>")
                    Dim noLog = Path.Combine(Path.GetDirectoryName(elsewhere), "NoLog")
                    Directory.CreateDirectory(noLog)
                    ShowMain()
@@ -21,11 +22,16 @@ Public Class ReaderTests
                                                      Click(f, "OK")
                                                  End If
                                              End Sub)
-                       If pair(1) <> "" Then Assert.Contains(pair(1), shown.Last())
+                       If pair(1) <> "" Then
+                           Assert.Contains(pair(1), shown.Last())
+                           dialog.Cancel_Button.PerformClick()
+                           Assert.DoesNotContain("NoLog", TagVariables.ProjectFolder & TagVariables.LogFolder)
+                       End If
                        ShowMain()
                    Next
                    Assert.Equal("Beldanix Event Viewer:  Site7", main.Text)
                    Assert.Equal(1, main.lvEvents.Items.Count)
+                   Assert.Equal(Color.Yellow, Item(main.lvEvents, 1).SubItems(6).BackColor)
                    main.ProjectToolStripMenuItem.ShowDropDown()
                    Pump()
                    Assert.False(main.GetFilesToolStripMenuItem1.Enabled)

@@ -76,6 +76,8 @@ Public Class RunTimeTests
 
                    graph.btnShowAll.PerformClick()
                    Assert.Equal({0, 122400}, {axis.Minimum, axis.Maximum})
+                   Assert.Equal({graph.lblTotal.Text, graph.lblFromTime.Text, graph.lblToTime.Text, graph.lblRunTime.Text, graph.lblStarts.Text, graph.lblStops.Text, graph.lblFaults.Text, graph.lblFaultStops.Text},
+                                {graph.lblDisplayedTotal.Text, graph.lblDisplayedFromTime.Text, graph.lblDisplayedToTime.Text, graph.lblDisplayedRunTime.Text, graph.lblDisplayedStarts.Text, graph.lblDisplayedStops.Text, graph.lblDisplayedFaults.Text, graph.lblDisplayedFaultStops.Text})
 
                    Dim fromX = Enumerable.Range(0, graph.Chart1.Width).First(Function(px) axis.PixelPositionToValue(px) >= 3600)
                    Dim toX = Enumerable.Range(0, graph.Chart1.Width).First(Function(px) axis.PixelPositionToValue(px) >= 14400)
