@@ -52,6 +52,7 @@ Public Class EventListView
 
         ' The leading space pads the text away from the cell's left edge.
         e.Graphics.DrawString(" " + e.SubItem.Text, e.SubItem.Font, New SolidBrush(foreColor), e.Bounds, sf)
+        sf.Dispose()
     End Sub
 
     Private Sub event_drawColumnHeader(sender As Object, e As DrawListViewColumnHeaderEventArgs) Handles Me.DrawColumnHeader

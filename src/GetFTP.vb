@@ -126,9 +126,9 @@ Module GetFTP
                 ' AllDialogs lets the user see, and cancel, the delete. A cancel throws, which
                 ' ends in "Unknown Error".
                 My.Computer.FileSystem.DeleteDirectory(localPath, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
-                ' The folder is recreated empty. The HTTP listing then sees it as existing and
-                ' compares each file rather than taking everything.
-                System.IO.Directory.CreateDirectory(localPath)
+                ' The folder is recreated empty for FTP. The HTTP listing creates it itself and,
+                ' finding it new, takes every file, idx and bin files included.
+                If Not HTTPFiles Then System.IO.Directory.CreateDirectory(localPath)
             End If
 
 
@@ -456,7 +456,7 @@ Module GetFTP
             ' the stack in reverse order of discovery.
             While (scanStack.Peek IsNot Nothing) And (Not loadCanceled)
                 subStart = CStr(scanStack.Pop)
-                getFileList(localDirectory, ftpDirectory, subFolder & subStart, stack)    'This will go through each folder recursively.
+                If Not getFileList(localDirectory, ftpDirectory, subFolder & subStart, stack) Then Return False    'This will go through each folder recursively.
             End While
             Return True
         Catch ex As Exception
@@ -519,7 +519,8 @@ Module GetFTP
                 If Not (dirName = "." Or dirName = "..") AndAlso isInsideFolder(localDirectory, localDirectory & subFolder & "/" & dirName) Then
                     ' Subfolder paths are built with "/". The name therefore starts with a
                     ' separator, and it is appended directly to both the URL and the local path.
-                    getFileListHTTP(localDirectory, httpPath, subFolder & "/" & dirName, stack)
+                    ' A subfolder that cannot be listed fails the whole listing.
+                    If Not getFileListHTTP(localDirectory, httpPath, subFolder & "/" & dirName, stack) Then Return False
                 End If
             Next
 
@@ -664,11 +665,11 @@ Module GetFTP
         IParray = Split(IP, ".")
         If IParray.Length = 4 Then
             For counter As Integer = 0 To 3
-                ' Each of the four parts must be 1 to 3 characters long and numeric.
+                ' Each of the four parts must be 1 to 3 digits, from 0 to 255.
                 If IParray(counter).Length > 3 Or IParray(counter).Length < 1 Then
                     Return False
                 End If
-                If Not IsNumeric(IParray(counter)) Then
+                If Not IParray(counter).All(AddressOf Char.IsDigit) OrElse CInt(IParray(counter)) > 255 Then
                     Return False
                 End If
             Next

@@ -49,13 +49,13 @@ Public Class TestForm
         Me.Text = "Posting ... " & TextBoxURL.Text & "    " & TextBoxData.Text
         Dim parameters() As String = TextBoxData.Text.Split("&")
         Dim postParams As New Specialized.NameValueCollection()
-        For Each param In parameters
-            ' Each &-separated pair needs an "="; without one, bits(1) throws here, outside the
-            ' Try.
-            Dim bits() As String = param.Split("=")
-            postParams.Add(bits(0), bits(1))
-        Next
         Try
+            For Each param In parameters
+                ' Each &-separated pair needs an "="; without one, bits(1) throws into the Catch.
+                ' Only the first "=" splits, so a value may hold more.
+                Dim bits() As String = param.Split(New Char() {"="c}, 2)
+                postParams.Add(bits(0), bits(1))
+            Next
             ' allows repeating of Post.
             Do
                 myWebClient.UploadValues(TextBoxURL.Text, "POST", postParams)

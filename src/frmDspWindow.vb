@@ -75,7 +75,7 @@ Public Class frmDspWindow
                 VbusArray(i) = data(i)(6)
                 IbusArray(i) = data(i)(7)
                 FreqArray(i) = data(i)(8)
-                FreqCmdArray(i) = data(i)(10)
+                If FreqCmdShown Then FreqCmdArray(i) = data(i)(10)
             Next
 
             'Initialize variables that keep track of axis min and max
@@ -455,9 +455,9 @@ Public Class frmDspWindow
         ' Every series holds the same number of points, so one index is valid for all of them. The
         ' slider maximum is set to maxData - 1 to match.
         For Each series As DataVisualization.Charting.Series In ChartWindow.Series
-            series.Points(TrackBar1.Value).IsValueShownAsLabel = True
             ' Clears the previous label so each series shows at most one value label.
             series.Points(lastSliderValue).IsValueShownAsLabel = False
+            series.Points(TrackBar1.Value).IsValueShownAsLabel = True
         Next
 
         lastSliderValue = TrackBar1.Value

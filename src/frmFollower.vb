@@ -68,7 +68,9 @@ Public Class frmFollower
         CheckVa.Visible = False
         CheckVbus.Visible = False
         CheckIa.Visible = False
+        CheckIbus.Visible = False
         CheckFreq.Visible = False
+        ChartPreview.Visible = False
 
 
         TextBox2.Visible = True

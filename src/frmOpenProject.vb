@@ -12,6 +12,7 @@ Public Class frmOpenProject
         CenterInParent(Form1, Me)
         Dim projectBase As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Beldanix\Event Viewer\Projects"
         cboProjectName.Items.Clear()
+        projects.Clear()
         ' A blank first entry means "nothing chosen", which the OK handler rejects through an
         ' empty Text.
         cboProjectName.Items.Add("")
@@ -119,16 +120,6 @@ Public Class frmOpenProject
         ' name.
         Dim projectName As String = strArray(strArray.Length - 1)
 
-        If Form1.projectOpened Then
-            SecondaryProjectOpened = True
-            If MsgBox("You currently have a project open.  Would you like to close the current project and open a new one?", MsgBoxStyle.YesNo, "Open New Project") = MsgBoxResult.Yes Then
-                CleanUpForm1()
-            Else
-                Me.Close()
-                Exit Sub
-            End If
-        End If
-
         If Directory.Exists(strFolder) Then
         Else
             MsgBox("Project Files have been moved and cannot be opened.", MsgBoxStyle.Information, "Files Moved")
@@ -141,6 +132,16 @@ Public Class frmOpenProject
             MsgBox("Project is missing log folder.", MsgBoxStyle.Information, "Files Moved")
             frmOpenProject_Load(sender, e)
             Exit Sub
+        End If
+
+        If Form1.projectOpened Then
+            SecondaryProjectOpened = True
+            If MsgBox("You currently have a project open.  Would you like to close the current project and open a new one?", MsgBoxStyle.YesNo, "Open New Project") = MsgBoxResult.Yes Then
+                CleanUpForm1()
+            Else
+                Me.Close()
+                Exit Sub
+            End If
         End If
 
         'set project and log folder values

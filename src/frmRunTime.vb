@@ -659,7 +659,6 @@ Public Class frmRunTime
                     If newWidth <= Me.zoomWidthMin Then
                         TrackBarZoom.Value = TrackBarZoom.Minimum
                         Me.lblTimeShown.Text = Me.formatTimeCount(newWidth, True, 2, "," & System.Environment.NewLine)
-                        Me.lblTimeShown.Text = ""
                     ElseIf newWidth >= Me.zoomWidthMax Then
                         TrackBarZoom.Value = TrackBarZoom.Maximum
                         Me.lblTimeShown.Text = Me.formatTimeCount(newWidth, True, 2, "," & System.Environment.NewLine)
@@ -745,7 +744,7 @@ Public Class frmRunTime
                 num = seconds \ 3600
                 seconds = seconds Mod 3600
                 divisionName = "Hour"
-            ElseIf seconds > 60 Then
+            ElseIf seconds >= 60 Then
                 num = seconds \ 60
                 seconds = seconds Mod 60
                 divisionName = "Minute"

@@ -293,7 +293,7 @@ Module Module_files
                 Dim address As String = getLastIP()
                 Return New String() {address}
             ElseIf type = 2 Then
-                Dim inverters = settingsXml.SelectNodes("//inverter")
+                Dim inverters = settingsXml.SelectNodes("//Inverter")
                 ' With no inverter elements this is an empty array, because the upper bound is -1.
                 Dim addresses(inverters.Count - 1) As String
                 For i As Integer = 0 To inverters.Count - 1
@@ -309,7 +309,7 @@ Module Module_files
     End Function
 
     Public Sub saveInverterIP(IP As String, Logical As String)
-        Dim invertNode As XmlNode = settingsXml.SelectSingleNode("/Inverter[ID=" & Logical & "]")
+        Dim invertNode As XmlNode = settingsXml.SelectSingleNode("//Inverter[ID=" & Logical & "]")
         If invertNode Is Nothing Then
             Dim newNodeXML As String = "<Inverter>" & Environment.NewLine & "<ID>" & Logical & "</ID>" & Environment.NewLine & "<IP>" & IP & "</IP>" _
                             & Environment.NewLine & "</Inverter>"
@@ -343,18 +343,18 @@ Module Module_files
     End Function
 
     ''' <summary>
-    ''' Counts only inverters whose follower log folder exists. An entry whose logical value is
+    ''' Counts only inverters whose follower log folder exists. An entry whose ID value is
     ''' missing or not numeric is skipped.
     ''' </summary>
     Public Function getInverterCount() As Integer
         If getProjectType() = 1 Then
             Return 1
         End If
-        Dim inverters = settingsXml.SelectNodes("//inverter")
+        Dim inverters = settingsXml.SelectNodes("//Inverter")
         Dim count As Integer = 0
         For Each invert As XmlNode In inverters
             Try
-                Dim addr As Integer = invert("logical").InnerText
+                Dim addr As Integer = invert("ID").InnerText
                 Dim location As String = getFollowerLocation(addr)
                 If Directory.Exists(location) Then
                     count += 1
@@ -773,13 +773,13 @@ Module Module_files
                 rowString = ""
                 For i As Integer = 0 To item.SubItems.Count - 1
                     ' The first cell is written as ="value" so spreadsheet programs keep it as
-                    ' text, for example leading zeros. The other cells are only quoted. Example
-                    ' row: ="0001","Fault".
+                    ' text, for example leading zeros. The other cells are only quoted. A quote
+                    ' inside a cell is doubled. Example row: ="0001","Fault".
                     If i = 0 Then
                         rowString = rowString & "=""" 'Deliberately removed third quote from end
                     Else : rowString = rowString & ",""" 'Deliberately removed third quote from end
                     End If
-                    rowString = rowString & item.SubItems(i).Text & """"
+                    rowString = rowString & item.SubItems(i).Text.Replace("""", """""") & """"
                 Next
                 writer.WriteLine(rowString)
             Next

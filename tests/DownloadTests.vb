@@ -22,6 +22,7 @@ Public Class Controllers
         ' 127.0.0.2: follower 2, HTTP.
         Dim follower = Path.Combine(Folder, "127.0.0.2")
         WriteLog(Path.Combine(follower, "log"), "00000000.csv", Ev(1, "2026-11-01 08:00:01", 1111, 0))
+        WriteFile(Path.Combine(follower, "log", "events.idx"), "0")
         WriteFile(Path.Combine(follower, "registers.txt"), Identity & "40009=3" & vbLf & "40191=2")
         ' 127.0.0.3: a controller whose registers choose FTP (rev 2).
         Dim ftp = Path.Combine(Folder, "127.0.0.3")
@@ -30,10 +31,18 @@ Public Class Controllers
         WriteFile(Path.Combine(ftp, "registers.txt"), Identity & "40009=2" & vbLf & "40191=1")
         ' 127.0.0.4: no Modbus, HTTP only.
         WriteLog(Path.Combine(Folder, "127.0.0.4", "log"), "00000000.csv", Ev(1, "2026-11-01 08:00:00", 1111, 0))
+        ' 127.0.0.5 (HTTP) and 127.0.0.6 (FTP): a subfolder whose name ends its URL early, so it cannot be listed.
+        WriteLog(Path.Combine(Folder, "127.0.0.5", "log"), "00000000.csv", Ev(1, "2026-11-01 08:00:00", 1111, 0))
+        WriteFile(Path.Combine(Folder, "127.0.0.5", "log", "a#b", "00000000.dat"), "")
+        Dim ftpUnlisted = Path.Combine(Folder, "127.0.0.6")
+        WriteLog(Path.Combine(ftpUnlisted, "log"), "00000000.csv", Ev(1, "2026-11-01 08:00:00", 1111, 0))
+        WriteFile(Path.Combine(ftpUnlisted, "log", "a#b", "00000000.dat"), "")
+        WriteFile(Path.Combine(ftpUnlisted, "registers.txt"), Identity & "40009=2" & vbLf & "40191=1")
 
         Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Controller.exe") & """ """ & Folder & """")
         Start("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.3 -p 21 -d """ & ftp & """")
-        For Each endpoint In {("127.0.0.1", 80), ("127.0.0.1", 502), ("127.0.0.3", 21)}
+        Start("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.6 -p 21 -d """ & ftpUnlisted & """")
+        For Each endpoint In {("127.0.0.1", 80), ("127.0.0.1", 502), ("127.0.0.3", 21), ("127.0.0.6", 21)}
             WaitFor(endpoint.Item1, endpoint.Item2)
         Next
     End Sub
@@ -99,7 +108,7 @@ Public Class DownloadTests
 
                    Assert.Empty(GetFiles("127.0.0.1"))
                    Assert.Equal({"00000000.csv", "00000400.csv", Path.Combine("data", "00000000.dat")}, Names(Path.Combine(project, "log")))
-                   Assert.Equal({"00000000.csv"}, Names(Path.Combine(project, "2", "log")))
+                   Assert.Equal({"00000000.csv", "events.idx"}, Names(Path.Combine(project, "2", "log")))
                    Dim main = Forms.Form1
                    Assert.Equal(3, main.cboEventFiles.Items.Count)
                    Assert.True(main.lvEvents.Items.Count > 0)
@@ -149,12 +158,25 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
+    Public Sub GetFiles_WhereASubfolderCannotBeListed_OverHTTPOrFTP_Fails()
+        UI.Run(Sub()
+                   NewProject("Get8")
+                   OpenProject("Get8")
+                   For Each address In {"127.0.0.5", "127.0.0.6"}
+                       Assert.Contains("Failed to connect", Assert.Single(GetFiles(address)))
+                   Next
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub GetFollowerFiles_PutsTheFilesInThatFollowersFolder()
         UI.Run(Sub()
                    Dim project = NewProject("Get5")
                    OpenProject("Get5")
                    Assert.Empty(GetFiles("127.0.0.2", follower:=True))
-                   Assert.Equal({"00000000.csv"}, Names(Path.Combine(project, "2", "log")))
+                   Assert.Equal({"00000000.csv", "events.idx"}, Names(Path.Combine(project, "2", "log")))
+                   Assert.Empty(GetFiles("127.0.0.2", clear:=True, follower:=True))
+                   Assert.Equal({"00000000.csv", "events.idx"}, Names(Path.Combine(project, "2", "log")))
                    Assert.Contains("Inverter &2 Log", Forms.Form1.ParallelDriveToolStripMenuItem.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text))
                End Sub)
     End Sub
@@ -197,6 +219,9 @@ Public Class DownloadTests
                    test.TextBoxURL.Text = "http://127.0.0.4/api/folders/log"
                    test.TextBoxData.Text = "a=1&b=2"
                    test.TextBoxDelay.Text = "50"
+                   test.TextBoxData.Text = "a"
+                   Assert.Contains("Error Posting", Assert.Single(Answering(Sub() test.Button3.PerformClick())))
+                   test.TextBoxData.Text = "a=1&b=2"
                    test.CheckBoxLoop.Checked = True
                    For Each loopButton In {test.Button2, test.Button3}
                        Dim seen As String = ""

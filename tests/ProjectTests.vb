@@ -14,7 +14,7 @@ Public Class ProjectTests
                    Forms.Form1.NewProjectToolStripMenuItem.PerformClick()
                    Pump()
                    Dim setup = OpenForm(Of frmProjectNameSetup)()
-                   For Each pair In {({"", "Project Name Missing"}), ({"a#b", "Invalid System Characters"}), ({"com1", "Invalid System Characters"}), ({"Taken", "Duplicate Project Name"})}
+                   For Each pair In {({"", "Project Name Missing"}), ({"a#b", "Invalid System Characters"}), ({"My ""Site""", "Invalid System Characters"}), ({"com1", "Invalid System Characters"}), ({"Taken", "Duplicate Project Name"})}
                        setup.txtProjectName.Text = pair(0)
                        Dim shown = Answering(Sub() setup.OK_Button.PerformClick())
                        Assert.Contains(pair(1), Assert.Single(shown))
@@ -66,6 +66,20 @@ Public Class ProjectTests
                    Assert.Contains("No Project Name Selected", Assert.Single(Answering(Sub() Forms.frmOpenProject.OK_Button.PerformClick())))
                    Assert.Equal("Beldanix Event Viewer:  Alpha", main.Text)
                    Assert.Equal(6, main.lvEvents.Items.Count)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub InverterAddresses_SavedInTheSettings_AreUpdatedInPlace_ReadBack_AndCounted()
+        UI.Run(Sub()
+                   Dim folder = ViewingTests.ParallelProject("Inverters")
+                   OpenProject("Inverters")
+                   saveInverterIP("127.0.0.9", "1")
+                   saveInverterIP("127.0.0.8", "2")
+                   saveInverterIP("127.0.0.7", "1")
+                   Assert.Equal(2, Text.RegularExpressions.Regex.Matches(File.ReadAllText(Path.Combine(folder, "settings.xml")), "<Inverter>").Count)
+                   Assert.Equal({"127.0.0.7", "127.0.0.8"}, getInverterIPs())
+                   Assert.Equal(1, getInverterCount())
                End Sub)
     End Sub
 End Class

@@ -35,8 +35,20 @@ Public Class ViewingTests
                    Assert.All(waves.ChartWindow.Series.Cast(Of DataVisualization.Charting.Series), Sub(s) Assert.Equal(1, s.BorderWidth))
                    waves.TrackBar1.Value = 100
                    Raise(waves.TrackBar1, "OnScroll")
+                   Raise(waves.TrackBar1, "OnScroll")
                    Assert.Equal(0.1, CDbl(waves.txtSliderValue.Text))
                    Assert.True(waves.ChartWindow.Series("Va").Points(100).IsValueShownAsLabel)
+                   waves.Close()
+
+                   ' A capture without the frequency command column.
+                   WriteFile(Path.Combine(ProjectsFolder(), "Beta", "log", "data", "00000402_dsp_window.csv"),
+                             String.Join(vbLf, Wave().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Substring(0, l.LastIndexOf(","c)))))
+                   SelectRow(main.lvEvents, &H401)
+                   SelectRow(main.lvEvents, &H402)
+                   Assert.Empty(Answering(Sub() main.btnViewWaves.PerformClick()))
+                   waves = OpenForm(Of frmDspWindow)()
+                   Assert.Equal(1664, waves.ChartWindow.Series("Frequency").Points.Count)
+                   Assert.DoesNotContain("Frequency Cmd", waves.ChartWindow.Series.Cast(Of DataVisualization.Charting.Series).Select(Function(s) s.Name))
                    waves.Close()
                End Sub)
     End Sub
