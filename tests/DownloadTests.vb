@@ -32,11 +32,11 @@ Public Class Controllers
         ' 127.0.0.4: no Modbus, HTTP only.
         WriteLog(Path.Combine(Folder, "127.0.0.4", "log"), "00000000.csv", Ev(1, "2026-11-01 08:00:00", 1111, 0))
         ' 127.0.0.5 (HTTP) and 127.0.0.6 (FTP): a subfolder whose name ends its URL early, so it cannot be listed.
-        WriteLog(Path.Combine(Folder, "127.0.0.5", "log"), "00000000.csv", Ev(1, "2026-11-01 08:00:00", 1111, 0))
-        WriteFile(Path.Combine(Folder, "127.0.0.5", "log", "a#b", "00000000.dat"), "")
+        For Each unlisted In {"127.0.0.5", "127.0.0.6"}
+            WriteLog(Path.Combine(Folder, unlisted, "log"), "00000000.csv", Ev(1, "2026-11-01 08:00:00", 1111, 0))
+            WriteFile(Path.Combine(Folder, unlisted, "log", "a#b", "00000000.dat"), "")
+        Next
         Dim ftpUnlisted = Path.Combine(Folder, "127.0.0.6")
-        WriteLog(Path.Combine(ftpUnlisted, "log"), "00000000.csv", Ev(1, "2026-11-01 08:00:00", 1111, 0))
-        WriteFile(Path.Combine(ftpUnlisted, "log", "a#b", "00000000.dat"), "")
         WriteFile(Path.Combine(ftpUnlisted, "registers.txt"), Identity & "40009=2" & vbLf & "40191=1")
 
         Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Controller.exe") & """ """ & Folder & """")
@@ -217,7 +217,6 @@ Public Class DownloadTests
                    Assert.True(File.Exists(Path.Combine(target, "log", "00000000.csv")))
 
                    test.TextBoxURL.Text = "http://127.0.0.4/api/folders/log"
-                   test.TextBoxData.Text = "a=1&b=2"
                    test.TextBoxDelay.Text = "50"
                    test.TextBoxData.Text = "a"
                    Assert.Contains("Error Posting", Assert.Single(Answering(Sub() test.Button3.PerformClick())))
