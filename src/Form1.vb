@@ -234,12 +234,12 @@ Public Class Form1
 
     Private Sub GetFilesToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles GetFilesToolStripMenuItem1.Click
         If projectIsLocal = True Then
-            Dim file As frmFTP = New frmFTP()
-            file.follower = False
+            Dim frm As frmFTP = New frmFTP()
+            frm.follower = False
             ' Only this download preloads the last used IP; the follower download below leaves IP
             ' unset.
-            file.IP = Module_files.getLastIP()
-            file.Show()
+            frm.IP = Module_files.getLastIP()
+            frm.Show()
         ElseIf projectOpened = True Then
             MsgBox("File download is not available for this type of project; open a named project or create a new project to get files", vbOKOnly, "Folder Not Available")
         Else
@@ -310,9 +310,9 @@ Public Class Form1
 
     Private Sub GetFollowerFilesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GetFollowerFilesToolStripMenuItem.Click
         If projectIsLocal = True Then
-            Dim file As frmFTP = New frmFTP()
-            file.follower = True
-            file.Show()
+            Dim frm As frmFTP = New frmFTP()
+            frm.follower = True
+            frm.Show()
         ElseIf projectOpened = True Then
             MsgBox("File download is not available for this type of project; open a named project or create a new project to get files", vbOKOnly, "Folder Not Available")
         Else
@@ -448,9 +448,9 @@ Public Class Form1
 
         ' True from zipProject leads to opening the project folder; False shows the failure
         ' message.
-        Dim errorFlags As Boolean = zipProject()
+        Dim zipped As Boolean = zipProject()
 
-        If errorFlags = True Then
+        If zipped = True Then
             System.Diagnostics.Process.Start("explorer.exe", """" & TagVariables.ProjectFolder & """")
         Else
             MsgBox("Failed to Zip Project Folder", vbExclamation, "File Operation Failed")
@@ -496,27 +496,27 @@ Public Class Form1
 
         ' The plot loop below reads rows 0 to stopTime - startTime, so fewer rows than that throw
         ' IndexOutOfRangeException. No rows at all make Min throw on the empty arrays.
-        Dim files As String()() = readDspWindowFile(rawData, startTime, stopTime)
+        Dim rows As String()() = readDspWindowFile(rawData, startTime, stopTime)
 
-        Dim Va As Integer() = New Integer(files.Length - 1) {}
-        Dim Vb As Integer() = New Integer(files.Length - 1) {}
-        Dim Vc As Integer() = New Integer(files.Length - 1) {}
-        Dim Vbus As Integer() = New Integer(files.Length - 1) {}
-        Dim Ia As Integer() = New Integer(files.Length - 1) {}
-        Dim Ib As Integer() = New Integer(files.Length - 1) {}
-        Dim Ic As Integer() = New Integer(files.Length - 1) {}
-        Dim Ibus As Integer() = New Integer(files.Length - 1) {}
+        Dim Va As Integer() = New Integer(rows.Length - 1) {}
+        Dim Vb As Integer() = New Integer(rows.Length - 1) {}
+        Dim Vc As Integer() = New Integer(rows.Length - 1) {}
+        Dim Vbus As Integer() = New Integer(rows.Length - 1) {}
+        Dim Ia As Integer() = New Integer(rows.Length - 1) {}
+        Dim Ib As Integer() = New Integer(rows.Length - 1) {}
+        Dim Ic As Integer() = New Integer(rows.Length - 1) {}
+        Dim Ibus As Integer() = New Integer(rows.Length - 1) {}
         ' Each row holds eight integer columns in the order Va, Vb, Vc, Ia, Ib, Ic, Vbus, Ibus.
         ' Bus voltage is column 6, after the currents.
-        For i = 0 To files.Length - 1
-            Va(i) = files(i)(0)
-            Vb(i) = files(i)(1)
-            Vc(i) = files(i)(2)
-            Ia(i) = files(i)(3)
-            Ib(i) = files(i)(4)
-            Ic(i) = files(i)(5)
-            Vbus(i) = files(i)(6)
-            Ibus(i) = files(i)(7)
+        For i = 0 To rows.Length - 1
+            Va(i) = rows(i)(0)
+            Vb(i) = rows(i)(1)
+            Vc(i) = rows(i)(2)
+            Ia(i) = rows(i)(3)
+            Ib(i) = rows(i)(4)
+            Ic(i) = rows(i)(5)
+            Vbus(i) = rows(i)(6)
+            Ibus(i) = rows(i)(7)
         Next
 
         ' One range covers all four voltage traces so they share the axis. After the adjustments
@@ -712,13 +712,13 @@ Public Class Form1
 
     Sub FollowerMenuItems_Click(ByVal sender As ToolStripMenuItem, ByVal e As EventArgs)
         Try
-            Dim myStr = sender.Text
+            Dim itemText = sender.Text
 
             ' The id is the single character after the first "&", so "Inverter &3 Log" gives 3.
             ' Only ids 1 to 9 fit, which covers the 1 to 8 built in addParallelMenuItems. Any
             ' parse failure is swallowed.
-            Dim prntxt As String = myStr.Substring(myStr.IndexOf("&") + 1, 1)
-            Dim id As Integer = Integer.Parse(prntxt)
+            Dim idText As String = itemText.Substring(itemText.IndexOf("&") + 1, 1)
+            Dim id As Integer = Integer.Parse(idText)
 
             Dim frm As frmFollower
             frm = New frmFollower(getFollowerLocation(id), 0, id)

@@ -60,9 +60,9 @@ Module GetFTP
             Else
                 'Find out behavior based on the software version.
                 Dim software As Long = getSoftwareBase()
-                Dim vcaVer() As Integer = getVarRev()
-                Dim var As String = CStr(vcaVer(0))
-                Dim rev As String = CStr(vcaVer(1))
+                Dim varRev() As Integer = getVarRev()
+                Dim var As String = CStr(varRev(0))
+                Dim rev As String = CStr(varRev(1))
                 ' Single digits are zero-padded for the error message. For example, var 5 and rev
                 ' 2 show as "810041-05-02".
                 If var.Length = 1 Then var = "0" & var
@@ -236,14 +236,14 @@ Module GetFTP
                 ' FileMode.Create overwrites an existing local file, which is needed when a file
                 ' with a changed size is fetched again.
                 Using fs As New System.IO.FileStream(localfile, IO.FileMode.Create)
-                    Dim byteArry(2047) As Byte
-                    Dim pointer As Integer = 0
+                    Dim buffer(2047) As Byte
+                    Dim bytesRead As Integer = 0
                     Do
                         ' Read returns 0 only at the end of the stream. Each pass writes exactly
                         ' the bytes read, so the final partial block is not padded.
-                        pointer = st.Read(byteArry, 0, byteArry.Length)
-                        fs.Write(byteArry, 0, pointer)
-                    Loop Until pointer = 0
+                        bytesRead = st.Read(buffer, 0, buffer.Length)
+                        fs.Write(buffer, 0, bytesRead)
+                    Loop Until bytesRead = 0
                     st.Close()
                     fs.Flush()
                     fs.Close()

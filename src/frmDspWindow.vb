@@ -467,7 +467,7 @@ Public Class frmDspWindow
     ''' <summary>
     ''' Also runs on Esc, because btnExit is the form's CancelButton.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnExit.Click
+    Private Sub btnExit_Click(sender As Object, e As EventArgs) Handles btnExit.Click
         'Close form 
         Me.Close()
 

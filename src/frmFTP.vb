@@ -69,10 +69,10 @@ Public Class frmFTP
 
                     Else
                         ' Followers are fetched only when the entered address is the leader's IP.
-                        Dim ilist = getFollowerList()
+                        Dim followers = getFollowerList()
                         ' A unit label is added only when followers exist, so a single-unit result
                         ' stays unlabeled.
-                        If ilist.Count > 0 Then
+                        If followers.Count > 0 Then
                             If CDbl(getLogAddress()) > 0 Then
                                 msg = "Inverter " & getLogAddress() & ":   " & msg
                             Else
@@ -80,7 +80,7 @@ Public Class frmFTP
                             End If
                         End If
 
-                        For Each i As Integer In ilist
+                        For Each i As Integer In followers
                             Dim ipaddr = getInverterIP(i)
                             ' Followers without an IP are skipped and get no line in the results.
                             If Not ipaddr = "" Then
@@ -118,7 +118,7 @@ Public Class frmFTP
 
     End Sub
 
-    Private Sub ButtonIP_Click(sender As Object, e As EventArgs) Handles BtnIP.Click
+    Private Sub BtnIP_Click(sender As Object, e As EventArgs) Handles BtnIP.Click
         TxtFTPEntry.Text = "192.168.1.2"
         BtnGet.Select()
     End Sub

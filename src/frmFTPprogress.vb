@@ -25,7 +25,7 @@ Public Class frmFTPprogress
     ''' <summary>
     ''' A minimize is undone so the window stays reachable while Form1 is disabled.
     ''' </summary>
-    Private Sub testtt() Handles Me.Resize
+    Private Sub frmFTPprogress_Resize() Handles Me.Resize
         If Me.WindowState = FormWindowState.Minimized Then Me.WindowState = FormWindowState.Normal
 
     End Sub

@@ -35,16 +35,16 @@ Public Class frmFollower
         If line > 0 Then
             Dim fileName As String = getHexRange(line) & ".csv"
             ' FindString matches the first item that starts with this name, ignoring case.
-            Dim file As Integer = cboEventFiles.FindString(fileName)
+            Dim index As Integer = cboEventFiles.FindString(fileName)
 
 
-            If file > -1 Then
+            If index > -1 Then
                 ' Me.line is kept only when the file exists; otherwise it stays 0 and the Shown
                 ' handler seeks no row.
                 Me.line = line
                 ' Setting the index loads that file through SelectedIndexChanged, so the rows
                 ' exist before the form is shown.
-                cboEventFiles.SelectedIndex = file
+                cboEventFiles.SelectedIndex = index
             Else
                 cboEventFiles.SelectedIndex = 1
             End If
@@ -85,7 +85,7 @@ Public Class frmFollower
         lvEvents.Focus()
     End Sub
 
-    Private Sub frmFollower_Load(sender As Object, e As System.EventArgs) Handles MyBase.Shown
+    Private Sub frmFollower_Shown(sender As Object, e As System.EventArgs) Handles MyBase.Shown
         If Me.line > 0 Then
             For Each item As EventLogItem In lvEvents.Items
                 ' Compared as a number, so a line number stored as "0042" matches 42.
@@ -212,7 +212,7 @@ Public Class frmFollower
     End Sub
 
 
-    Private Sub frmFollower_Load_1(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmFollower_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         ' Key input
         Me.KeyPreview = True
     End Sub
@@ -307,7 +307,7 @@ Public Class frmFollower
         search.Show()
     End Sub
 
-    Private Sub Form1_keyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmFollower_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
             ' Ctrl+F opens the same custom search as the menu; any exception is ignored.
             If (e.Control AndAlso e.KeyCode = Keys.F) Then

@@ -56,9 +56,9 @@ Public Class frmOpenProject
             For i = 1 To 8
                 If System.IO.Directory.Exists(getFollowerLocation(i)) Then
                     ' The "&" makes the inverter number the menu mnemonic.
-                    Dim ToolStripMenuItem_ As New System.Windows.Forms.ToolStripMenuItem("Inverter &" & i & " Log")
-                    AddHandler ToolStripMenuItem_.Click, AddressOf My.Forms.Form1.FollowerMenuItems_Click
-                    Form1.ParallelDriveToolStripMenuItem.DropDownItems.Add(ToolStripMenuItem_)
+                    Dim item As New System.Windows.Forms.ToolStripMenuItem("Inverter &" & i & " Log")
+                    AddHandler item.Click, AddressOf My.Forms.Form1.FollowerMenuItems_Click
+                    Form1.ParallelDriveToolStripMenuItem.DropDownItems.Add(item)
                 End If
             Next
         End If
@@ -165,10 +165,10 @@ Public Class frmOpenProject
         For i = 1 To 8
             Dim strFollowerLocation As String = getFollowerLocation(i)
             If System.IO.Directory.Exists(getFollowerLocation(i)) Then
-                Dim ToolStripMenuItem_ As New System.Windows.Forms.ToolStripMenuItem("Inverter &" & i & " Log")
-                AddHandler ToolStripMenuItem_.Click, AddressOf My.Forms.Form1.FollowerMenuItems_Click
+                Dim item As New System.Windows.Forms.ToolStripMenuItem("Inverter &" & i & " Log")
+                AddHandler item.Click, AddressOf My.Forms.Form1.FollowerMenuItems_Click
 
-                Form1.ParallelDriveToolStripMenuItem.DropDownItems.Add(ToolStripMenuItem_)
+                Form1.ParallelDriveToolStripMenuItem.DropDownItems.Add(item)
                 Form1.projectIsParallel = True
             End If
         Next
@@ -237,7 +237,7 @@ Public Class frmOpenProject
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnNewProject.Click
+    Private Sub btnNewProject_Click(sender As Object, e As EventArgs) Handles btnNewProject.Click
         ' Set before Close so the Disposed handler leaves the main form disabled for the next
         ' dialog.
         newProject = True
@@ -277,7 +277,7 @@ Public Class frmOpenProject
 
     End Sub
 
-    Private Sub txtSearchProjects_SelectedIndexChanged(sender As Object, e As KeyEventArgs) Handles txtSearchProjects.KeyDown
+    Private Sub txtSearchProjects_KeyDown(sender As Object, e As KeyEventArgs) Handles txtSearchProjects.KeyDown
         If e.KeyCode = Keys.Down Then
             cboProjectName.Focus()
             ' The bounds checks keep SelectedIndex within the list; index 0 is the blank entry.

@@ -804,11 +804,11 @@ Public Class frmRunTime
         Return resultDate
     End Function
 
-    Private Sub Chart1_Click(sender As Object, e As EventArgs) Handles Chart1.MouseEnter
+    Private Sub Chart1_MouseEnter(sender As Object, e As EventArgs) Handles Chart1.MouseEnter
         lblMouseTime.Visible = True
     End Sub
 
-    Private Sub Chart1_exit(sender As Object, e As EventArgs) Handles Chart1.MouseLeave
+    Private Sub Chart1_MouseLeave(sender As Object, e As EventArgs) Handles Chart1.MouseLeave
         lblMouseTime.Visible = False
     End Sub
 

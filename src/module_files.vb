@@ -297,8 +297,8 @@ Module Module_files
                 ' With no inverter elements this is an empty array, because the upper bound is -1.
                 Dim addresses(inverters.Count - 1) As String
                 For i As Integer = 0 To inverters.Count - 1
-                    Dim invert = inverters(i)
-                    addresses(i) = invert("IP").InnerText
+                    Dim inverter = inverters(i)
+                    addresses(i) = inverter("IP").InnerText
                 Next
                 Return addresses
             End If
@@ -309,14 +309,14 @@ Module Module_files
     End Function
 
     Public Sub saveInverterIP(IP As String, Logical As String)
-        Dim invertNode As XmlNode = settingsXml.SelectSingleNode("//Inverter[ID=" & Logical & "]")
-        If invertNode Is Nothing Then
+        Dim inverterNode As XmlNode = settingsXml.SelectSingleNode("//Inverter[ID=" & Logical & "]")
+        If inverterNode Is Nothing Then
             Dim newNodeXML As String = "<Inverter>" & Environment.NewLine & "<ID>" & Logical & "</ID>" & Environment.NewLine & "<IP>" & IP & "</IP>" _
                             & Environment.NewLine & "</Inverter>"
             Dim settingNode As XmlNode = settingsXml.SelectSingleNode("//settings")
             settingNode.InnerXml = settingNode.InnerXml & newNodeXML
         Else
-            invertNode("IP").InnerText = IP
+            inverterNode("IP").InnerText = IP
         End If
         settingsXml.Save(settingsPath)
     End Sub
@@ -333,8 +333,8 @@ Module Module_files
     Public Function getLastInverter() As String
         Try
             If settingsXml.SelectSingleNode("//type").InnerText = "parallel" Then
-                Dim invertNode As XmlNode = settingsXml.SelectSingleNode("//last")
-                Return invertNode.InnerText
+                Dim inverterNode As XmlNode = settingsXml.SelectSingleNode("//last")
+                Return inverterNode.InnerText
             End If
             Return ""
         Catch ex As Exception
@@ -352,9 +352,9 @@ Module Module_files
         End If
         Dim inverters = settingsXml.SelectNodes("//Inverter")
         Dim count As Integer = 0
-        For Each invert As XmlNode In inverters
+        For Each inverter As XmlNode In inverters
             Try
-                Dim addr As Integer = invert("ID").InnerText
+                Dim addr As Integer = inverter("ID").InnerText
                 Dim location As String = getFollowerLocation(addr)
                 If Directory.Exists(location) Then
                     count += 1
@@ -625,10 +625,10 @@ Module Module_files
             If Not Directory.Exists(TagVariables.ProjectFolder) OrElse Not Directory.Exists(TagVariables.LogFolder) Then
                 Return False
             End If
-            Dim useLog As Boolean = False
+            Dim hasFollowers As Boolean = False
             For i As Integer = 1 To 8
                 If Directory.Exists(getFollowerLocation(i)) Then
-                    useLog = True
+                    hasFollowers = True
                     Exit For
                 End If
             Next
@@ -641,7 +641,7 @@ Module Module_files
             ' With follower folders present the whole project folder is packed. The archive is
             ' built outside that folder and then moved in, because the output file must not sit
             ' inside the directory being compressed.
-            If useLog Then
+            If hasFollowers Then
                 Dim localZip = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Beldanix\Event Viewer\Projects\" & Form1.projectName & ".zip"
                 If My.Computer.FileSystem.FileExists(localZip) Then
                     My.Computer.FileSystem.DeleteFile(localZip)
