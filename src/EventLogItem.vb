@@ -112,7 +112,7 @@ Public Class EventLogItem
 
             ' check codes
             Case "1110", "1111", "1112", "1113", "1114"
-                Me.SubItems(6).BackColor = Color.LightGreen
+                Me.SubItems(index_eventName).BackColor = Color.LightGreen
             Case Else
                 ' Nothing
 
@@ -122,13 +122,13 @@ Public Class EventLogItem
         Select Case True
 
             Case Trim(Me.eventType) = "Fault"
-                Me.SubItems(4).BackColor = Color.Red
+                Me.SubItems(index_eventType).BackColor = Color.Red
 
             Case Trim(Me.eventType) = "Lockout"
-                Me.SubItems(4).BackColor = Color.LightBlue
+                Me.SubItems(index_eventType).BackColor = Color.LightBlue
 
             Case Trim(Me.eventType) = "Warning", Trim(Me.eventType) = "Limit"
-                Me.SubItems(4).BackColor = Color.Yellow
+                Me.SubItems(index_eventType).BackColor = Color.Yellow
 
             Case Else
                 ' Nothing 
@@ -142,7 +142,6 @@ Public Class EventLogItem
         End If
         ' "14:05:09" splits into hour 14, minute 5, second 9 on the date of eventDate.
         Dim aTime() As String = eventTime24.Split(New Char() {":"c, " "c})
-        Dim time = New System.DateTime(eventDate.Year, eventDate.Month, eventDate.Day, aTime(0), aTime(1), aTime(2))
-        Return time
+        Return New System.DateTime(eventDate.Year, eventDate.Month, eventDate.Day, aTime(0), aTime(1), aTime(2))
     End Function
 End Class

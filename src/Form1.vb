@@ -291,9 +291,6 @@ Public Class Form1
 #Region "Test Functions"
 
     Private Sub TESTHTTPToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TESTHTTPToolStripMenuItem.Click
-        Dim filepath As String = "c:\test\parallel"
-        Dim IP As String = "172.29.87.10"
-
         Dim MyForm As TestForm = New TestForm
         MyForm.Show()
     End Sub
@@ -432,12 +429,12 @@ Public Class Form1
 
             If highlightCodes.Contains(eventcode) Then
                 'highlight
-                item.SubItems(6).BackColor = Color.Yellow
+                item.SubItems(EventLogItem.index_eventName).BackColor = Color.Yellow
             Else
                 ' Only cells that are exactly yellow are reset to the row colour, so other cell
                 ' colours survive a highlight refresh.
-                If item.SubItems(6).BackColor.Equals(Color.Yellow) Then
-                    item.SubItems(6).BackColor = item.BackColor
+                If item.SubItems(EventLogItem.index_eventName).BackColor.Equals(Color.Yellow) Then
+                    item.SubItems(EventLogItem.index_eventName).BackColor = item.BackColor
                 End If
             End If
         Next
@@ -810,8 +807,6 @@ Public Class Form1
         Dim searchResult = New frmSearchResults(runtimeList.ToArray, 0, Nothing)
 
         Dim maxruntime As Long = 0
-        Dim freezecount As Integer = 0
-        Dim freezelines As Integer = 0
 
         For Each item As EventLogItem In searchResult.lvEvents.Items
             'check time value
@@ -824,8 +819,7 @@ Public Class Form1
                 maxruntime = newRuntime
             Else
                 'drive reboot
-                freezecount += 1
-                item.SubItems(6).BackColor = Color.FromArgb(0, 163, 224)
+                item.SubItems(EventLogItem.index_eventName).BackColor = Color.FromArgb(0, 163, 224)
             End If
         Next
 

@@ -133,7 +133,6 @@ Module GetFTP
 
 
             'Get the file list and put all filenames into a string array.
-            Dim web As New WebClient()
             Dim success As Boolean = False
             Dim sizeTotal As Integer = 0
             Dim fileListStack As New Stack()        'This should be implemented for all files to download, not all files!
@@ -692,8 +691,7 @@ Module GetFTP
         If (parts.Length < 2) Then
             Return ""
         End If
-        Dim extension As String = parts(parts.Length - 1)
-        Return extension
+        Return parts(parts.Length - 1)
     End Function
 
 End Module

@@ -7,7 +7,7 @@ Public Class frmFTP
         ' The main form is disabled and dimmed while this dialog is open; the closing handler
         ' restores it on every close path.
         Form1.Enabled = False
-        Form1.Opacity = 70 / 100
+        Form1.Opacity = 0.7
         ' A preset IP takes precedence over follower mode. Follower mode only prefills the partial
         ' subnet and hides the legacy button.
         If Not IP = "" Then
@@ -24,7 +24,7 @@ Public Class frmFTP
 
     Private Sub frmFTP_closing() Handles Me.FormClosing 'Runs sub when closing
         Form1.Enabled = True
-        Form1.Opacity = 100 / 100
+        Form1.Opacity = 1
         Form1.BringToFront()
     End Sub
 

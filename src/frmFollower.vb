@@ -242,9 +242,9 @@ Public Class frmFollower
             ' highlights.
             codeInt = Integer.Parse(log.eventCode)
             If Form1.highlightCodes.Contains(codeInt) Then
-                log.SubItems(6).BackColor = Color.Yellow
-            ElseIf log.SubItems(6).BackColor.Equals(Color.Yellow) Then
-                log.SubItems(6).BackColor = log.BackColor
+                log.SubItems(EventLogItem.index_eventName).BackColor = Color.Yellow
+            ElseIf log.SubItems(EventLogItem.index_eventName).BackColor.Equals(Color.Yellow) Then
+                log.SubItems(EventLogItem.index_eventName).BackColor = log.BackColor
             End If
         Next
 

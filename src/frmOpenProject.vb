@@ -73,7 +73,6 @@ Public Class frmOpenProject
             System.IO.Directory.CreateDirectory(TagVariables.LogFolder)
         End If
 
-        Dim aryFi As System.IO.FileInfo() = di1.GetFiles("*.csv", System.IO.SearchOption.TopDirectoryOnly)
         Dim fi As System.IO.FileInfo
         For Each fi In di1.GetFiles("*.csv", System.IO.SearchOption.TopDirectoryOnly)
             ' Each file is inserted at index 1, so the list ends up in reverse enumeration order
@@ -153,7 +152,6 @@ Public Class frmOpenProject
         Form1.cboEventFiles.Items.Add("")
 
         Dim di As New System.IO.DirectoryInfo(TagVariables.LogFolder)
-        Dim aryFi As System.IO.FileInfo() = di.GetFiles("*.csv", System.IO.SearchOption.TopDirectoryOnly)
         Dim fi As System.IO.FileInfo
         For Each fi In di.GetFiles("*.csv", SearchOption.TopDirectoryOnly)
             ' Same ordering as the local case: reverse enumeration order, with the blank entry
@@ -163,7 +161,6 @@ Public Class frmOpenProject
 
         Form1.projectIsParallel = False
         For i = 1 To 8
-            Dim strFollowerLocation As String = getFollowerLocation(i)
             If System.IO.Directory.Exists(getFollowerLocation(i)) Then
                 Dim item As New System.Windows.Forms.ToolStripMenuItem("Inverter &" & i & " Log")
                 AddHandler item.Click, AddressOf My.Forms.Form1.FollowerMenuItems_Click
@@ -207,12 +204,6 @@ Public Class frmOpenProject
     Public Sub CenterInParent(ByVal parent As Form, ByVal child As Form)
         Dim x As Integer
         Dim y As Integer
-        Dim formTarget As Form
-        Dim formMe As Form
-
-
-        formTarget = parent
-        formMe = child
 
         ' Places the form on a fixed offset from the parent's top-left corner, not on the parent's
         ' size. For a parent at (100,50) and a 664x165 form: x = CInt(616.5) - 332 = 284 and y =

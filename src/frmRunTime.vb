@@ -94,7 +94,7 @@ Public Class frmRunTime
         y_unknown = 2
         yMin = -1
         yMax = 4
-        color_running = System.Drawing.Color.FromArgb(0, 255, 64) 'green, as drawRunTimePoint's closing points
+        color_running = System.Drawing.Color.FromArgb(0, 255, 64) 'green
         color_stopped = Color.Orange
         color_off = Color.Gray
         color_unknown = Color.Goldenrod
@@ -123,7 +123,7 @@ Public Class frmRunTime
         Dim first As EventLogItem = runEvents.FirstOrDefault(Function(ev) ev.eventCode <> "")
         If first Is Nothing Then Exit Sub
         initialTime = first.getFullDate()
-        initialSeconds = initialTime.Ticks / (10 ^ 7)
+        initialSeconds = initialTime.Ticks / TimeSpan.TicksPerSecond
 
         Dim x As Integer = 0
         For Each eli As EventLogItem In runEvents
@@ -132,7 +132,7 @@ Public Class frmRunTime
                 drawRunTimePoint(driveState.unknown, x, driveEvent.none, eli, "", True)
                 Continue For
             End If
-            x = CInt(CLng(eli.getFullDate().Ticks / (10 ^ 7)) - initialSeconds)
+            x = CInt(CLng(eli.getFullDate().Ticks / TimeSpan.TicksPerSecond) - initialSeconds)
             xMax = Math.Max(xMax, x)
             If eli.eventCode >= 1111 And eli.eventCode <= 1114 Then
                 drawRunTimePoint(driveState.running, x, driveEvent.none, eli)
@@ -196,7 +196,7 @@ Public Class frmRunTime
                 ' A tick is 100 ns, so dividing by 10^7 gives seconds since DateTime.MinValue. The
                 ' division yields a Double, so storing it in a Long rounds to the nearest second
                 ' rather than truncating.
-                curr = time.Ticks / (10 ^ 7)
+                curr = time.Ticks / TimeSpan.TicksPerSecond
                 If curr < startSeconds Then
                     'determine the initial state, but don't add to the statistics
                     If eli.eventCode >= 1111 And eli.eventCode <= 1114 Then
@@ -253,8 +253,7 @@ Public Class frmRunTime
         If publish Then
             GroupBoxDisplayed.Visible = True
             ' The Displayed total is the width of the range, not the span of the events inside it.
-            Dim totalTimeString As String = formatTimeCount(endSeconds - startSeconds, False, 3, ", ")
-            lblDisplayedTotal.Text = totalTimeString
+            lblDisplayedTotal.Text = formatTimeCount(endSeconds - startSeconds, False, 3, ", ")
             lblDisplayedFaults.Text = stats.faults
             lblDisplayedFaultStops.Text = stats.faultStops
             lblDisplayedRunTime.Text = formatTimeCount(stats.runTime, False, 3, ", ")
@@ -262,8 +261,8 @@ Public Class frmRunTime
             lblDisplayedStops.Text = stats.stops
 
             ' Inverse of the tick conversion above: seconds times 10^7 gives ticks again.
-            lblDisplayedFromTime.Text = New Date(startSeconds * 10000000L).ToString(dateFormat)
-            lblDisplayedToTime.Text = New Date(endSeconds * 10000000L).ToString(dateFormat)
+            lblDisplayedFromTime.Text = New Date(startSeconds * TimeSpan.TicksPerSecond).ToString(dateFormat)
+            lblDisplayedToTime.Text = New Date(endSeconds * TimeSpan.TicksPerSecond).ToString(dateFormat)
 
             ' Changing Checked raises CheckedChanged, which shows or hides the labels and updates
             ' labelsShown. The labelsShown test avoids redoing labels that are already in the
@@ -291,10 +290,8 @@ Public Class frmRunTime
 
     Public Sub drawRunTimePoint(state As driveState, time As Integer, ev As driveEvent, eli As EventLogItem, Optional toolText As String = "", Optional ByVal endFile As Boolean = False)
         'run time statistics
-        Dim pointColor As Color
-        pointColor = System.Drawing.Color.FromArgb(0, 255, 64) 'green
-        Dim customColor As Color
-        customColor = pointColor
+        Dim pointColor As Color = color_running
+        Dim customColor As Color = pointColor
 
         Dim newPoint As DataVisualization.Charting.DataPoint
         Dim stateChange As Boolean = state <> lastState
@@ -541,9 +538,7 @@ Public Class frmRunTime
         Try
             Me.lblTimeShown.Text = Me.formatTimeCount(newWidth, True, 2, "," & System.Environment.NewLine)
             Me.lblDisplayedTotal.Text = Me.formatTimeCount(newWidth, False, 3, ", ")
-            Dim axisX As Axis
-            axisX = Chart1.ChartAreas(0).AxisX
-            With axisX
+            With Chart1.ChartAreas(0).AxisX
                 Dim oldWidth As Integer = xWidth
                 xWidth = newWidth
                 Dim minimum As Integer = CInt(.Minimum)
@@ -626,8 +621,7 @@ Public Class frmRunTime
             If e.Button = Windows.Forms.MouseButtons.Left Then
 
                 With Chart1.ChartAreas(0).AxisX
-                    Dim xPos As Double
-                    xPos = CDbl(e.X)
+                    Dim xPos As Double = e.X
                     ' The pixel is clamped to the chart's width before conversion, so releasing
                     ' outside the chart selects up to the edge.
                     If e.X < 0 Then
@@ -799,9 +793,7 @@ Public Class frmRunTime
 
     'converts an offset in seconds from the initial time into a date
     Private Function getDateFromOffset(ByVal offset As Long) As Date
-        Dim resultDate As Date = initialTime
-        resultDate = resultDate.AddSeconds(offset)
-        Return resultDate
+        Return initialTime.AddSeconds(offset)
     End Function
 
     Private Sub Chart1_MouseEnter(sender As Object, e As EventArgs) Handles Chart1.MouseEnter
@@ -816,7 +808,7 @@ Public Class frmRunTime
         Try
             Dim exactTime As Long
 
-            exactTime = CLng(Chart1.ChartAreas(0).AxisX.PixelPositionToValue(CDbl(e.X)))
+            exactTime = CLng(Chart1.ChartAreas(0).AxisX.PixelPositionToValue(e.X))
             If exactTime < Chart1.ChartAreas(0).AxisX.Minimum Then
                 Exit Sub
             ElseIf exactTime > Chart1.ChartAreas(0).AxisX.Maximum Then

@@ -142,7 +142,7 @@ Public Class frmSearchResults
             ' lookup. Column 7 shows the same mark.
             If data = "" Then
                 selected_evt.eventData1 = "-"
-                selected_evt.SubItems(7).Text = "-"
+                selected_evt.SubItems(EventLogItem.index_eventData1).Text = "-"
             Else
                 TextBox1.Text = data
                 If Not data = "" Then
@@ -169,7 +169,7 @@ Public Class frmSearchResults
             ' Same "-" mark for the second data field, shown in column 8.
             If data = "" Then
                 selected_evt.eventData2 = "-"
-                selected_evt.SubItems(8).Text = "-"
+                selected_evt.SubItems(EventLogItem.index_eventData2).Text = "-"
             Else
                 TextBox2.Text = data
             End If

@@ -450,9 +450,7 @@ Module Module_files
     End Function
 
     Public Function getFollowerLocation(address As Integer) As String
-        Dim folder = TagVariables.ProjectFolder
-        folder = TagVariables.ProjectFolder & "\" & address & "\log"
-        Return folder
+        Return TagVariables.ProjectFolder & "\" & address & "\log"
     End Function
 
     ''' <summary>
