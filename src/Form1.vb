@@ -212,7 +212,7 @@ Public Class Form1
 
 #Region "Project Menu"
     'project menu
-    Private Sub ProjectToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProjectToolStripMenuItem.DropDownOpened
+    Private Sub ProjectToolStripMenuItem_DropDownOpened(sender As Object, e As EventArgs) Handles ProjectToolStripMenuItem.DropDownOpened
         ' Menu states are recomputed each time the drop-down opens. File download also needs a
         ' local project.
         If projectOpened = True Then
@@ -686,7 +686,7 @@ Public Class Form1
         frm.Show()
     End Sub
 
-    Private Sub SearchToolStripMenuItem_Click(sender As ToolStripMenuItem, e As EventArgs) Handles SearchToolStripMenuItem.DropDownOpened
+    Private Sub SearchToolStripMenuItem_DropDownOpened(sender As ToolStripMenuItem, e As EventArgs) Handles SearchToolStripMenuItem.DropDownOpened
         If projectOpened = True Then
             CustomToolStripMenuItem.Enabled = True
             ByTypeToolStripMenuItem.Enabled = True

@@ -59,7 +59,7 @@ Public Class frmProjectNameSetup
         Me.Close()
     End Sub
 
-    Private Sub frmProjectNameSetup_active(sender As Object, e As System.EventArgs) Handles Me.Activated
+    Private Sub frmProjectNameSetup_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
         ' Puts the caret back in the name box each time the dialog is activated.
         txtProjectName.Focus()
     End Sub
